@@ -3,6 +3,18 @@ Imports VB = Microsoft.VisualBasic
 
 Public Class DateAndTime
 
+    Public Structure SYSTEMDATE
+        Dim wYear As Short
+        Dim wMonth As Short
+        Dim wDay As Short
+    End Structure
+
+    Public Structure SYSTEMTIME
+        Dim wHour As Short
+        Dim wMinute As Short
+        Dim wSecond As Short
+    End Structure
+
     ''' <summary>
     ''' Both ends are inclusive; the equality test is already covered by the range test.
     ''' </summary>

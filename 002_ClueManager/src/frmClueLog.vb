@@ -332,7 +332,7 @@ Public Class frmClueLog
         rtn = rtn & "Clue Collection Name: " & IncidentName & vbCrLf
         rtn = rtn & "Clue Collection Location: " & FolderSaveName & vbCrLf
         rtn = rtn & "Date and Time: " & GetDateAndTime() & vbCrLf
-        rtn = rtn & "Prepared Using: " & Title & " Version " & Version & vbCrLf
+        rtn = rtn & "Prepared Using: " & Title & " Version " & Globals.Version & vbCrLf
         rtn = rtn & vbCrLf
         Return rtn
     End Function
@@ -430,7 +430,7 @@ Public Class frmClueLog
         rtn = rtn & "Clue Collection Name," & IncidentName & vbCrLf
         rtn = rtn & "Clue Collection Location," & FolderSaveName & vbCrLf
         rtn = rtn & "Date and Time," & GetDateAndTime() & vbCrLf
-        rtn = rtn & "Prepared Using," & Title & " Version " & Version & vbCrLf
+        rtn = rtn & "Prepared Using," & Title & " Version " & Globals.Version & vbCrLf
         rtn = rtn & vbCrLf
         Return rtn
     End Function

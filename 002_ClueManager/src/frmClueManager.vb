@@ -998,7 +998,7 @@ Public Class frmClueManager
         str = "Clue Collection Name: " & IncidentName & vbCrLf
         str = str & "Clue Collection Location: " & FolderSaveName & vbCrLf
         str = str & "Date and Time: " & GetDateAndTime() & vbCrLf
-        str = str & "Prepared Using: " & Title & " Version " & Version & vbCrLf
+        str = str & "Prepared Using: " & Title & " Version " & Globals.Version & vbCrLf
 
         str = str & vbCrLf
 
@@ -1432,7 +1432,7 @@ Public Class frmClueManager
         str = "Clue Collection Name," & IncidentName & vbCrLf
         str = str & "Clue Collection Location," & FolderSaveName & vbCrLf
         str = str & "Date and Time," & GetDateAndTime() & vbCrLf
-        str = str & "Prepared Using," & Title & " Version " & Version & vbCrLf
+        str = str & "Prepared Using," & Title & " Version " & Globals.Version & vbCrLf
 
         str = str & vbCrLf
 
@@ -1563,7 +1563,7 @@ Public Class frmClueManager
     End Sub
 
     Private Sub mnuSendEmailToClueManagerAuthor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSendEmailToClueManagerAuthor.Click
-        Email.Open("author@mail.example", "Clue Manager - Version " & Version, "")
+        Email.Open("author@mail.example", "Clue Manager - Version " & Globals.Version, "")
     End Sub
 
     Private Sub mnuCheckForUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCheckForUpdates.Click
@@ -1583,7 +1583,7 @@ Public Class frmClueManager
         Dim msg As String
         Dim answer As MsgBoxResult
 
-        If Not TestInput.IsNumber(Version) Then
+        If Not TestInput.IsNumber(Globals.Version) Then
             ' if this is a special version, don't bother updating
             If Not blnStartup Then MsgBox("This is a special version. Cannot check for update.", MsgBoxStyle.Information, Title)
             Exit Sub
@@ -1603,9 +1603,9 @@ Public Class frmClueManager
 
         ' Versions compare as decimal numbers, so "2.10" reads as 2.1 and ranks below "2.9".
         newversion_dbl = CDbl(newversion_str)
-        oldversion_dbl = CDbl(Version)
+        oldversion_dbl = CDbl(Globals.Version)
 
-        msg = "Your version of Clue Manager: " & Version & "." & vbCr
+        msg = "Your version of Clue Manager: " & Globals.Version & "." & vbCr
         msg = msg & "Latest version of Clue Manager: " & newversion_str & "." & vbCr
         If newversion_dbl <= oldversion_dbl Then
             ' there is NO new version

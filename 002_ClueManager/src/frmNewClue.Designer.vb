@@ -120,7 +120,7 @@ Partial Class frmNewClue
         '
         Me.txtOperationaPeriod._DecimalPoint = False
         Me.txtOperationaPeriod._HighlightText = False
-        Me.txtOperationaPeriod._KeyStrokes = _miveVia.ExtendedTextbox.KeystrokeOption.AllKeys
+        Me.txtOperationaPeriod._KeyStrokes = _miveVia.ExtendedTextbox.KeystrokeOption.All
         Me.txtOperationaPeriod._MinusSign = False
         Me.txtOperationaPeriod._ThousandsSeparator = False
         Me.txtOperationaPeriod._TrimSpaces = True

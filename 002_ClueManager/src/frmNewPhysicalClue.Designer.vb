@@ -75,7 +75,7 @@ Partial Public Class frmNewPhysicalClue
         '
         Me.txtClueNumber._DecimalPoint = False
         Me.txtClueNumber._HighlightText = True
-        Me.txtClueNumber._KeyStrokes = _miveVia.ExtendedTextbox.KeystrokeOption.NumericOnly
+        Me.txtClueNumber._KeyStrokes = _miveVia.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtClueNumber._MinusSign = False
         Me.txtClueNumber._ThousandsSeparator = False
         Me.txtClueNumber._TrimSpaces = True

@@ -133,7 +133,7 @@ Public Class frmShowClue
 		Dim dlgSaveFile As New SaveFileDialog
 		' With no rows, no dialog is shown and no file is written.
 		If lvw.Items.Count = 0 Then
-			MsgBox("Nothing to save", vbOKOnly + vbExclamation, Title)
+			MsgBox("Nothing to save", vbOKOnly Or vbExclamation, Title)
 			Exit Sub
 		End If
 		Dim strSaveToCSV As String
@@ -148,10 +148,10 @@ Public Class frmShowClue
 		myTextFileOps.TextSave = strSaveToCSV
 		If myTextFileOps.FileSaveText() Then
 			strFileName = myTextFileOps.FileNameAndPath
-			MsgBox(strFileName & " created", vbOKOnly + MsgBoxStyle.Information, Title)
+			MsgBox(strFileName & " created", vbOKOnly Or MsgBoxStyle.Information, Title)
 			Exit Sub
 		Else
-			MsgBox("Unable to save file" & strFileName, vbOKOnly + MsgBoxStyle.Information, Title)
+			MsgBox("Unable to save file" & strFileName, vbOKOnly Or MsgBoxStyle.Information, Title)
 			Exit Sub
 		End If
 	End Sub

@@ -1,0 +1,52 @@
+/* Stand-in for the three Windows kernel32 functions Clue Manager calls, which Mono doesn't have.
+   Mono loads it for "kernel32" as libkernel32.so from the program's folder; the build puts it there.
+   GetDriveTypeA tells the drive type from the file system that holds the path, GetVersionEx
+   answers that it cannot tell a Windows version, and GetLastError gives the last error. */
+#include <sys/vfs.h>
+
+#define DRIVE_NO_ROOT_DIR 1
+#define DRIVE_FIXED 3
+#define DRIVE_REMOTE 4
+#define DRIVE_CDROM 5
+#define DRIVE_RAMDISK 6
+#define ERROR_PATH_NOT_FOUND 3
+#define ERROR_NOT_SUPPORTED 50
+
+static __thread int last_error;
+
+unsigned int GetDriveTypeA(const char *path)
+{
+    struct statfs fs;
+
+    if (statfs(path, &fs) != 0) {
+        last_error = ERROR_PATH_NOT_FOUND;
+        return DRIVE_NO_ROOT_DIR;
+    }
+    switch ((unsigned long)fs.f_type) {
+    case 0x01021994: /* tmpfs */
+    case 0x858458f6: /* ramfs */
+        return DRIVE_RAMDISK;
+    case 0x9660:     /* iso9660 */
+    case 0x15013346: /* udf */
+        return DRIVE_CDROM;
+    case 0x6969:     /* nfs */
+    case 0x517b:     /* smb */
+    case 0xff534d42: /* cifs */
+    case 0xfe534d42: /* smb2 */
+        return DRIVE_REMOTE;
+    default:
+        return DRIVE_FIXED;
+    }
+}
+
+int GetVersionEx(void *info)
+{
+    (void)info;
+    last_error = ERROR_NOT_SUPPORTED;
+    return 0;
+}
+
+int GetLastError(void)
+{
+    return last_error;
+}
