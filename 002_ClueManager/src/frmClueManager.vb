@@ -268,6 +268,7 @@ Public Class frmClueManager
         InitializeMenus()
 
         NewClueCollection.ShowDialog()
+        NewClueCollection.Dispose()
         If IncidentInProgress Then
             InitializeMenus()
             ShowListViews()
@@ -416,6 +417,7 @@ Public Class frmClueManager
         newclue = New frmNewPhysicalClue
         newclue.Icon = Me.Icon
         newclue.ShowDialog(Me)
+        newclue.Dispose()
 
         ' Success is set by the dialog, so it is read only after ShowDialog returns.
         If Success = MenuReturnValues.Cancel Then
@@ -456,6 +458,7 @@ Public Class frmClueManager
         formincident.Icon = Me.Icon
 
         formincident.ShowDialog(Me)
+        formincident.Dispose()
 
         ' When the name is unchanged the title is left alone. Otherwise a selected row is
         ' required, because the title includes its clue number.
@@ -687,6 +690,7 @@ Public Class frmClueManager
             formadd.Icon = Me.Icon
 
             formadd.ShowDialog(Me)
+            formadd.Dispose()
 
             ShowFormTitle()
             UpdateListViews()
@@ -945,6 +949,7 @@ Public Class frmClueManager
         objPrintListView.Icon = Me.Icon
 
         pdat = objPrintListView.ShowDialog()
+        objPrintListView.Dispose()
 
         If pdat <> System.Windows.Forms.DialogResult.OK Then
             Exit Sub
@@ -1098,6 +1103,7 @@ Public Class frmClueManager
                 Dim viewimage As New frmViewImage(imagefilename)
                 viewimage.Icon = Me.Icon
                 viewimage.ShowDialog()
+                viewimage.Dispose()
             End If
         Else
             EditData()
@@ -1152,6 +1158,7 @@ Public Class frmClueManager
         formadd = New frmNewClue(entry)
         formadd.Icon = Me.Icon
         formadd.ShowDialog(Me)
+        formadd.Dispose()
 
         ' set column widths
         For number = 1 To lvwClueDetails.Columns.Count - 1
@@ -1306,6 +1313,7 @@ Public Class frmClueManager
 
         export.Icon = Me.Icon
         export.ShowDialog()
+        export.Dispose()
 
 
     End Sub
@@ -1324,6 +1332,7 @@ Public Class frmClueManager
 
         view.Icon = Me.Icon
         view.ShowDialog()
+        view.Dispose()
     End Sub
 
     Private Sub mnuPrintAllClues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintAllClues.Click
@@ -1499,6 +1508,7 @@ Public Class frmClueManager
         formnew = New frmNewPhysicalClue(str)
         formnew.Icon = Me.Icon
         formnew.ShowDialog(Me)
+        formnew.Dispose()
 
         If Success = MenuReturnValues.Cancel Then
             Exit Sub
@@ -1516,6 +1526,7 @@ Public Class frmClueManager
         formclue = New frmNewClue(newnumber)
         formclue.Icon = Me.Icon
         formclue.ShowDialog(Me)
+        formclue.Dispose()
 
         ' set column widths
         Dim number As Integer
@@ -1531,6 +1542,7 @@ Public Class frmClueManager
         objPrintListView.Icon = Me.Icon
 
         objPrintListView.ShowDialog()
+        objPrintListView.Dispose()
 
     End Sub
 
@@ -1688,6 +1700,7 @@ Public Class frmClueManager
         objPrintListView.Icon = Me.Icon
 
         objPrintListView.ShowDialog()
+        objPrintListView.Dispose()
 
     End Sub
 

@@ -507,6 +507,7 @@ Public Class frmNewClue
         Dim HowToChooseImage As New frmAddImage()
         HowToChooseImage.Icon = Me.Icon
         HowToChooseImage.ShowDialog()
+        HowToChooseImage.Dispose()
 
         ' ImageFileName is set by frmAddImage. Leaving it empty keeps the current image name.
         If ImageFileName <> "" Then

@@ -27,15 +27,14 @@ Partial Public Class frmSelectPrinter
         printer = SelectedPrinter
         If printer = "" Then printer = New PrinterSettings().PrinterName
         cboPrinter.SelectedIndex = cboPrinter.FindStringExact(printer)
+        btnAccept.Enabled = cboPrinter.SelectedIndex <> -1
+    End Sub
+
+    Private Sub cboPrinter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPrinter.SelectedIndexChanged
+        btnAccept.Enabled = True
     End Sub
 
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
-        If cboPrinter.SelectedIndex = -1 Then
-            MsgBox("Please select a printer.", MsgBoxStyle.Exclamation, Title)
-            cboPrinter.Focus()
-            Exit Sub
-        End If
-
         SelectedPrinter = CStr(cboPrinter.SelectedItem)
         Me.DialogResult = DialogResult.OK
     End Sub
