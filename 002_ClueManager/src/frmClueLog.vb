@@ -395,7 +395,7 @@ Public Class frmClueLog
             Dim f1 As New FileOpsReadWriteText("txt", "Text", SaveFileDialog1)
             f1.TextSave = text
             If f1.FileSaveText = True Then
-                MsgBox("Clue Log saved", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
+                MsgBox("Clue Log saved as " & f1.FileNameAndPath, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
             Else
                 MsgBox("Unable to save Clue Log", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
             End If
@@ -415,7 +415,7 @@ Public Class frmClueLog
             Dim f1 As New FileOpsReadWriteText("csv", "Text", SaveFileDialog1)
             f1.TextSave = text
             If f1.FileSaveText = True Then
-                MsgBox("Clue Log saved", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
+                MsgBox("Clue Log saved as " & f1.FileNameAndPath, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
             Else
                 MsgBox("Unable to save Clue Log", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, Title)
             End If

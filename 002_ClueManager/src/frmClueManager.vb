@@ -1208,6 +1208,7 @@ Public Class frmClueManager
                     myClueDetails(j).PreparedBy = myClueDetails(j + 1).PreparedBy
                     myClueDetails(j).DatePrepared = myClueDetails(j + 1).DatePrepared
                     myClueDetails(j).TimePrepared = myClueDetails(j + 1).TimePrepared
+                    myClueDetails(j).DetailsExist = myClueDetails(j + 1).DetailsExist
                 Next j
 
                 myClueDetails(NumberOfClues).ClueNumber = ""
