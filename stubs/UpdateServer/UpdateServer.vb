@@ -12,7 +12,7 @@ Module Program
             Console.Error.WriteLine("Usage: UpdateServer.exe FOLDER PORT")
             Environment.Exit(2)
         End If
-        Dim root As String = Path.GetFullPath(args(0)).TrimEnd(Path.DirectorySeparatorChar)
+        Dim root As String = Path.GetFullPath(args(0))
         Dim listener As New TcpListener(IPAddress.Loopback, Integer.Parse(args(1)))
         listener.Start()
         Console.WriteLine("Serving " & root & " on http://127.0.0.1:" & args(1) & "/")
@@ -32,36 +32,13 @@ Module Program
     Private Sub HandleRequest(stream As NetworkStream, root As String)
         Dim reader As New StreamReader(stream, Encoding.ASCII)
         Dim requestLine As String = reader.ReadLine()
-        Dim header As String = reader.ReadLine()
-        Do While Not String.IsNullOrEmpty(header) ' skip the headers; a GET has no body
-            header = reader.ReadLine()
+        Do While reader.ReadLine() <> "" ' skip the headers; a GET has no body
         Loop
         Console.WriteLine(requestLine)
-        Dim parts As String() = If(requestLine, "").Split(" "c)
-        If parts.Length < 3 Then
-            Send(stream, "400 Bad Request", Nothing) : Return
-        End If
-        If parts(0) <> "GET" Then
-            Send(stream, "405 Method Not Allowed", Nothing) : Return
-        End If
         ' Proxy-style "GET http://host/path HTTP/1.1" or plain "GET /path HTTP/1.1".
-        Dim target As String = parts(1)
-        Dim urlPath As String
-        If target.StartsWith("/") Then
-            urlPath = target.Split("?"c)(0)
-        Else
-            Dim uri As Uri = Nothing
-            If Not Uri.TryCreate(target, UriKind.Absolute, uri) Then
-                Send(stream, "400 Bad Request", Nothing) : Return
-            End If
-            urlPath = uri.AbsolutePath
-        End If
-        Dim relative As String = Uri.UnescapeDataString(urlPath).TrimStart("/"c)
-        Dim fullPath As String = Path.GetFullPath(Path.Combine(root, relative))
-        If Array.IndexOf(relative.Split("/"c, "\"c), "..") >= 0 OrElse
-                Not fullPath.StartsWith(root & Path.DirectorySeparatorChar) Then
-            Send(stream, "403 Forbidden", Nothing)
-        ElseIf File.Exists(fullPath) Then
+        Dim urlPath As String = New Uri(New Uri("http://localhost"), requestLine.Split(" "c)(1)).AbsolutePath
+        Dim fullPath As String = Path.Combine(root, Uri.UnescapeDataString(urlPath).TrimStart("/"c))
+        If File.Exists(fullPath) Then
             Send(stream, "200 OK", File.ReadAllBytes(fullPath))
         Else
             Send(stream, "404 Not Found", Nothing)
