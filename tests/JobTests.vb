@@ -354,4 +354,47 @@ Public Class JobTests
         Assert.True(myClueDetails(0).DetailsExist)
         Assert.Equal("002", mlvwClueDetails.Items(0).SubItems(1).Text)
     End Sub
+
+    <Fact>
+    Public Sub ImportImage_CopiesIntoTheCollection_RefusesItAgain_AndThePickerNamesIt()
+        OpenCollection()
+        Dim source As String = Path.Combine(Path.GetTempPath(), "cm" & Guid.NewGuid().ToString("N") & ".gif")
+        Using bmp As New Bitmap(40, 30)
+            bmp.Save(source, Imaging.ImageFormat.Gif)
+        End Using
+        Dim copy As String = Path.Combine(Folder, Path.GetFileName(source))
+        Dim import As Reflection.MethodInfo = GetType(frmClueManager).GetMethod("mnuImportImage_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Using a As New Answers("Open|" & source, "OK", "Open|" & source, "OK", "&Accept")
+            Dim f As New frmClueManager
+            import.Invoke(f, {Nothing, EventArgs.Empty})
+            import.Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Equal({"Successfully copied " & source & " to " & copy, copy & " already exists."}, {a.Seen(1), a.Seen(3)})
+            Assert.Equal(File.ReadAllBytes(source), File.ReadAllBytes(copy))
+
+            Dim picker As New frmAddImage
+            picker.ShowDialog()
+            Assert.Equal(Path.GetFileName(source), ImageFileName)
+            Assert.NotNull(picker.PictureBox1.Image)
+        End Using
+        File.Delete(source)
+    End Sub
+
+    <Fact>
+    Public Sub SaveClueAsTxt_WritesTitleAndDetails_AndSaysWhere()
+        OpenCollection("001|Alpha|Cap|No")
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim f As New frmClueManager
+        GetType(frmClueManager).GetMethod("FillClueDetails", flags).Invoke(f, Nothing)
+        mlvwClueDetails = f.lvwClueDetails
+        f.lvwClueNumber.Handle.ToInt32() ' SelectedItems needs the handle
+        f.lvwClueNumber.Items.Add("001").Selected = True ' as a click: fills the details pane
+        Dim txt As String = Path.Combine(Folder, "clue")
+        Using a As New Answers("Save|" & txt, "OK")
+            GetType(frmClueManager).GetMethod("mnuSaveClueAsTXTFile_Click", flags).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Equal("Clue #001 saved as " & txt & ".txt", a.Seen(1))
+        End Using
+        Dim saved() As String = File.ReadAllLines(txt & ".txt")
+        Assert.Equal("Clue Collection Name: Test Collection", saved(0))
+        Assert.Contains("Team That Located Clue: Alpha ", saved)
+    End Sub
 End Class
