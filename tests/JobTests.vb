@@ -131,6 +131,12 @@ Public Class JobTests
             d.PersonThatLocatedClue, d.ClueFound, d.CoordinatesOfFind, d.OptionalNotes, d.Photo, d.Photographer, d.ImageLocation,
             d.InstructionsToTeam, d.Other, d.ActionTaken, d.ClueResolved, d.AuthenticityOfClue, d.PreparedBy, d.DatePrepared, d.TimePrepared})
         Assert.True(d.DetailsExist)
+
+        ' A clue saved in 24-hour time opens for editing once 12-hour time is chosen.
+        MilitaryTime = False
+        Dim again As New frmNewClue("001")
+        again.Show()
+        Assert.Equal({"02:05 PM", "09:30 AM"}, {again.TimePickerStart.Text, again.TimePickerPrepared.Text})
     End Sub
 
     <Fact>
@@ -234,6 +240,10 @@ Public Class JobTests
         Assert.Equal({"003", "002", "001"}, rows())
         click(0)
         Assert.Equal({"001", "002", "003"}, rows())
+
+        f.mnuClose.PerformClick()
+        Application.DoEvents()
+        Assert.True(f.IsDisposed)
     End Sub
 
     ''' <summary>
@@ -249,9 +259,7 @@ Public Class JobTests
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         GetType(TextPrint).GetMethod("OnBeginPrint", flags).Invoke(doc, {New PrintEventArgs})
         Dim linesPerPage As New List(Of Integer)
-        Dim lineHeight As Single
         Using sheet As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(sheet)
-            lineHeight = doc.Font.GetHeight(g)
             Dim page As PrintPageEventArgs
             Dim start As Integer = 0
             Do
@@ -265,8 +273,9 @@ Public Class JobTests
             Loop While page.HasMorePages AndAlso linesPerPage.Count < 100
         End Using
         Assert.Equal(lineCount, linesPerPage.Sum())
-        Dim full As Integer = CInt(Math.Floor(900 / lineHeight))
-        Assert.InRange(linesPerPage(0), Math.Min(lineCount, full - 2), Math.Min(lineCount, full + 10))
+        ' How many lines fill a page depends on the machine's fonts; every full page holds as many.
+        If lineCount = 3 Then Assert.Equal({3}, linesPerPage) Else Assert.InRange(linesPerPage(0), 2, lineCount - 1)
+        Assert.All(linesPerPage.Take(linesPerPage.Count - 1), Sub(n) Assert.Equal(linesPerPage(0), n))
         Assert.Equal(CInt(Math.Ceiling(lineCount / linesPerPage(0))), linesPerPage.Count)
     End Sub
 
@@ -353,6 +362,15 @@ Public Class JobTests
         Assert.Equal({"002", "Bravo", ""}, {myClueDetails(0).ClueNumber, myClueDetails(0).TeamThatLocatedClue, myClueDetails(1).ClueNumber})
         Assert.True(myClueDetails(0).DetailsExist)
         Assert.Equal("002", mlvwClueDetails.Items(0).SubItems(1).Text)
+        Assert.Equal({Nothing, False}, {myClueDetails(1).TeamThatLocatedClue, myClueDetails(1).DetailsExist})
+
+        ' Deleting the last clue frees its slot too.
+        f.lvwClueNumber.Items(0).Selected = True
+        Using a As New Answers("Yes")
+            GetType(frmClueManager).GetMethod("mnuDeleteClue_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.Equal("Test Collection" & vbCrLf, File.ReadAllText(Cmg))
+        Assert.Equal({"", Nothing, False}, {myClueDetails(0).ClueNumber, myClueDetails(0).TeamThatLocatedClue, myClueDetails(0).DetailsExist})
     End Sub
 
     <Fact>

@@ -31,7 +31,7 @@ Public Class frmClueLog
     End Sub
 
     Private Sub mnuClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClose.Click
-        Me.Close()
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
     End Sub
 
     Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click

@@ -528,6 +528,7 @@ Public Class frmClueManager
             ' per line. With no clues left it holds only the name.
             If NumberOfClues = 0 Then
                 WriteFile(folder, IncidentName & vbCrLf)
+                InitializeOneData(0)
                 FillClueDetails()
                 ShowFormTitle()
             Else
@@ -1178,7 +1179,7 @@ Public Class frmClueManager
         For i = 0 To NumberOfClues
             If entry.ToLower = myClueDetails(i).ClueNumber.ToLower Then
                 If i = NumberOfClues Then
-                    myClueDetails(NumberOfClues).ClueNumber = ""
+                    InitializeOneData(NumberOfClues)
                     Exit Sub
                 End If
 
@@ -1211,7 +1212,7 @@ Public Class frmClueManager
                     myClueDetails(j).DetailsExist = myClueDetails(j + 1).DetailsExist
                 Next j
 
-                myClueDetails(NumberOfClues).ClueNumber = ""
+                InitializeOneData(NumberOfClues)
                 Exit Sub
             End If
         Next i

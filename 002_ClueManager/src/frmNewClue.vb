@@ -57,7 +57,7 @@ Public Class frmNewClue
             mblnEditing = True
             With myClueDetails(i)
                 DatePickerStart.Text = .DateLocated
-                TimePickerStart.Text = .TimeLocated
+                TimePickerStart.Value = DateTime.Parse(.TimeLocated)
                 txtOperationaPeriod.Text = .OperationaPeriod
                 txtXRef.Text = .XRef
                 cboTeamThatLocatedClue.Text = .TeamThatLocatedClue
@@ -79,7 +79,7 @@ Public Class frmNewClue
                 SetComboBox(.ClueResolved, cboClueResolved)
                 cboPreparedBy.Text = .PreparedBy
                 DatePickerPrepared.Text = .DatePrepared
-                TimePickerPrepared.Text = .TimePrepared
+                TimePickerPrepared.Value = DateTime.Parse(.TimePrepared)
             End With
         Else
             ' Every DropDownList combo needs a selection before saving, because btnAccept_Click
