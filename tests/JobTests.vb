@@ -132,11 +132,19 @@ Public Class JobTests
             d.InstructionsToTeam, d.Other, d.ActionTaken, d.ClueResolved, d.AuthenticityOfClue, d.PreparedBy, d.DatePrepared, d.TimePrepared})
         Assert.True(d.DetailsExist)
 
-        ' A clue saved in 24-hour time opens for editing once 12-hour time is chosen.
+        ' A clue saved in 24-hour time opens for editing once 12-hour time is chosen. A period that
+        ' is no number is kept as typed, and a line break in a note becomes a space.
         MilitaryTime = False
         Dim again As New frmNewClue("001")
         again.Show()
         Assert.Equal({"02:05 PM", "09:30 AM"}, {again.TimePickerStart.Text, again.TimePickerPrepared.Text})
+        again.txtOperationaPeriod.Text = "II"
+        again.txtActionTaken.Text = "Taken" & vbCrLf & "to base"
+        again.btnAccept.PerformClick()
+        Assert.True(again.IsDisposed)
+        Dim l() As String = Lines("001")
+        Assert.Equal({"02:05 PM", "II", "Taken to base", "09:30 AM", ""}, {l(2), l(3), l(15), l(20), l(21)})
+        Assert.Equal(0, OperationalPeriod)
     End Sub
 
     <Fact>
@@ -234,6 +242,8 @@ Public Class JobTests
         click(2)
         Assert.Equal({"001", "002", "003"}, rows())
         click(2)
+        Assert.Equal({"003", "002", "001"}, rows())
+        frmClueLog.UpdateLog() ' as after a clue is saved: the chosen order stays
         Assert.Equal({"003", "002", "001"}, rows())
         Assert.Equal(Color.Red, f.lvwClueLog.Items(0).ForeColor)
         click(0)
@@ -398,14 +408,58 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub ExportCollection_CopiesEveryFile_AndSaysWhenACopyFails()
+        OpenCollection("001|Alpha|Cap|No", "002|Bravo|Hat|Yes")
+        File.WriteAllBytes(Path.Combine(Folder, "pack.jpg"), {1, 2, 3})
+        mlvwClueNumber = New ListView
+        mlvwClueNumber.Items.Add("001")
+        mlvwClueNumber.Items.Add("002")
+        Dim target As String = Path.Combine(Folder, "copy")
+        Dim other As String = Path.Combine(Folder, "other")
+        Directory.CreateDirectory(target)
+        Directory.CreateDirectory(other)
+        Using a As New Answers("OK", "OK")
+            Dim f As New frmExport
+            f.Show()
+            f.txtFolder.Text = target
+            f.btnAccept.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(MenuReturnValues.Success, Success)
+            Assert.Equal({"001", "002", IncidentFilename, "pack.jpg"}, Directory.GetFiles(target).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n, StringComparer.Ordinal))
+
+            ' Clue 002's file is gone, so its copy fails: the dialog stays open and says so.
+            File.Delete(Path.Combine(Folder, "002"))
+            Success = MenuReturnValues.Cancel
+            Dim g As New frmExport
+            g.Show()
+            g.txtFolder.Text = other
+            g.btnAccept.PerformClick()
+            Assert.False(g.IsDisposed)
+            Assert.Equal(MenuReturnValues.Cancel, Success)
+            Assert.Equal({"Export to " & target & " complete.", "Unable to export Test Collection to " & other & "."}, a.Seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintClue_CancelledPrinterChoicePrintsNeitherDetailsNorImage()
+        OpenCollection("001|Alpha|Cap|No")
+        myClueDetails(0).ImageLocation = "pack.jpg"
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim f As frmClueManager = MainWindowWithClueSelected("001")
+        Dim printed As Boolean = False
+        AddHandler CType(GetType(frmClueManager).GetField("PrintDocument1", flags).GetValue(f), PrintDocument).BeginPrint, Sub(s, e) printed = True
+        Using a As New Answers("Cancel")
+            GetType(frmClueManager).GetMethod("mnuPrintClue_Click", flags).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Equal({" Select Printer"}, a.Seen)
+        End Using
+        Assert.False(printed)
+    End Sub
+
+    <Fact>
     Public Sub SaveClueAsTxt_WritesTitleAndDetails_AndSaysWhere()
         OpenCollection("001|Alpha|Cap|No")
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim f As New frmClueManager
-        GetType(frmClueManager).GetMethod("FillClueDetails", flags).Invoke(f, Nothing)
-        mlvwClueDetails = f.lvwClueDetails
-        f.lvwClueNumber.Handle.ToInt32() ' SelectedItems needs the handle
-        f.lvwClueNumber.Items.Add("001").Selected = True ' as a click: fills the details pane
+        Dim f As frmClueManager = MainWindowWithClueSelected("001")
         Dim txt As String = Path.Combine(Folder, "clue")
         Using a As New Answers("Save|" & txt, "OK")
             GetType(frmClueManager).GetMethod("mnuSaveClueAsTXTFile_Click", flags).Invoke(f, {Nothing, EventArgs.Empty})

@@ -43,6 +43,20 @@ Public Class RuleTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ExtendedTextbox_RaisesKeyDownKeyPressAndLeaveToTheForm()
+        Using box As New _miveVia.ExtendedTextbox With {._KeyStrokes = _miveVia.ExtendedTextbox.KeystrokeOption.NumbersOnly, ._TrimSpaces = True}
+            Dim raised As New List(Of String)
+            AddHandler box.KeyDown, Sub(s, e) raised.Add("KeyDown")
+            AddHandler box.KeyPress, Sub(s, e) raised.Add("KeyPress " & e.Handled.ToString())
+            AddHandler box.Leave, Sub(s, e) raised.Add("Leave " & box.Text)
+            box.Text = " 7 "
+            Accepts(box, "a"c)
+            GetType(_miveVia.ExtendedTextbox).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
+            Assert.Equal({"KeyDown", "KeyPress True", "Leave 7"}, raised)
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("02:15 PM", "14:15")>
     <InlineData("12:40 PM", "12:40")>
@@ -57,6 +71,20 @@ Public Class RuleTests
     <InlineData("01/06/2011 02:15 PM", "01/06/2011 14:15")>
     Public Sub ReturnMilitaryTime_KeepsOrConvertsTheTimePart(dateTime As String, expected As String)
         Assert.Equal(expected, Times.ReturnMilitaryTime(dateTime))
+    End Sub
+
+    <Fact>
+    Public Sub GetDateAndTime_WritesSlashesAndAmPmWhateverTheCulture()
+        Dim saved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tk-TM") ' "." dates, no AM/PM
+        Try
+            MilitaryTime = False
+            Dim stamp As String = Times.GetDateAndTime()
+            Assert.Matches("^\d\d/\d\d/\d{4} \d\d:\d\d [AP]M$", stamp)
+            Assert.Equal(Date.Today, Times.GetDate(stamp.Substring(0, 10), "00:00"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+        End Try
     End Sub
 
     <Fact>
@@ -147,7 +175,7 @@ Public Class RuleTests
             Compress.ZipIt(Folder, zipName)
             Using zip As New ZipFile(zipName)
                 Assert.True(zip.TestArchive(True))
-                Dim entries = zip.Cast(Of ZipEntry).ToDictionary(Function(z) Path.GetFileName(z.Name))
+                Dim entries = zip.Cast(Of ZipEntry).ToDictionary(Function(z) z.Name)
                 Assert.Equal({"001", "empty"}, entries.Keys.OrderBy(Function(k) k, StringComparer.Ordinal))
                 Using s As Stream = zip.GetInputStream(entries("001")), m As New MemoryStream
                     s.CopyTo(m)
@@ -161,16 +189,23 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub ReadTimelineFile_StopsAtBlankLine_DetailsExistFollowsTeam()
+    Public Sub ReadTimelineFile_ReadsPastBlankLine_DetailsExistFollowsTeam()
         Dim clue As String = Path.Combine(Folder, "001")
         myClueDetails(0).ClueFound = "kept"
         File.WriteAllText(clue, "001" & vbCrLf & "01/06/2011" & vbCrLf & "14:05" & vbCrLf & "2" & vbCrLf & "X" & vbCrLf & " " & vbCrLf & vbCrLf & "Hat")
         Assert.True(FileOperations.ReadTimelineFile(clue, 0))
-        Assert.Equal({"001", " ", "kept"}, {myClueDetails(0).ClueNumber, myClueDetails(0).TeamThatLocatedClue, myClueDetails(0).ClueFound})
+        Assert.Equal({"001", " ", "", "Hat"}, {myClueDetails(0).ClueNumber, myClueDetails(0).TeamThatLocatedClue, myClueDetails(0).PersonThatLocatedClue, myClueDetails(0).ClueFound})
         Assert.False(myClueDetails(0).DetailsExist)
 
         Assert.True(FileOperations.ReadTimelineFile(Path.Combine(Folder, "missing"), 0))
         Assert.False(FileOperations.LoadTimeline(Path.Combine(Folder, "missing"), 0))
+    End Sub
+
+    <Fact>
+    Public Sub DriveIsWritableToFile_ProbesTheGivenFolder()
+        Assert.True(FileOperations.DriveIsWritableToFile(Folder))
+        Assert.False(FileOperations.DriveIsWritableToFile(Path.Combine(Folder, "missing")))
+        Assert.Empty(Directory.GetFiles(Folder))
     End Sub
 
     <Fact>

@@ -70,6 +70,16 @@ Public MustInherit Class ProgramTest
                 "No", " ", " ", "Collect", " ", "bagged", resolved, "Unknown", "Lee", "01/07/2011", "09:30"}
     End Function
 
+    ''' <summary>The main window with the clue selected in its list, as a click leaves it.</summary>
+    Protected Shared Function MainWindowWithClueSelected(number As String) As frmClueManager
+        Dim f As New frmClueManager
+        GetType(frmClueManager).GetMethod("FillClueDetails", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+        mlvwClueDetails = f.lvwClueDetails
+        f.lvwClueNumber.Handle.ToInt32() ' SelectedItems needs the handle
+        f.lvwClueNumber.Items.Add(number).Selected = True ' as a click: fills the details pane
+        Return f
+    End Function
+
     ''' <summary>A click on a list view's column heading, as the user makes it.</summary>
     Protected Shared Sub ClickColumn(list As ListView, column As Integer)
         GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {New ColumnClickEventArgs(column)})

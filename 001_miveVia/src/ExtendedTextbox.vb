@@ -146,6 +146,7 @@ Public Class ExtendedTextbox
                 .SelectionStart = .Text.Length
             End If
         End With
+        MyBase.OnGotFocus(e)
     End Sub
 
     Dim meLastKeystroke As KeyPressed
@@ -161,6 +162,7 @@ Public Class ExtendedTextbox
         Else
             meLastKeystroke = KeyPressed.NothingSpecial
         End If
+        MyBase.OnKeyDown(e)
     End Sub
 
     Private mbIgnoreKeystroke As Boolean = False
@@ -185,6 +187,7 @@ Public Class ExtendedTextbox
                         AllowPhoneChar(e)
                 End Select
         End Select
+        MyBase.OnKeyPress(e)
     End Sub
 
     Protected Overrides Sub OnLeave(ByVal e As EventArgs)
@@ -194,6 +197,7 @@ Public Class ExtendedTextbox
             ' Trim removes all leading and trailing white space, not only spaces.
             Text = Text.Trim
         End If
+        MyBase.OnLeave(e)
     End Sub
 #End Region
 
@@ -247,9 +251,9 @@ Public Class ExtendedTextbox
             Select Case tSelectedNumericChar
                 Case mtMinus
                     If _mbMinusSign Then
-                        ' The minus sign is accepted only with the caret at the start. For
-                        ' example, with text "12" and the caret at 2, a minus is rejected.
-                        If SelectionStart > 0 Then
+                        ' The minus sign is accepted only with the caret at the start, and only
+                        ' once. For example, with text "12" and the caret at 2, a minus is rejected.
+                        If SelectionStart > 0 OrElse (Text.StartsWith(mtMinus) AndAlso SelectionLength = 0) Then
                             bIgnoreKeystroke = True
                         End If
                     Else

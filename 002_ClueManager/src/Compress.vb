@@ -32,7 +32,7 @@ Public Class Compress
             fs.Read(buffer, 0, buffer.Length)
 
             'create a ZipEntry for this file in the destination .zip file
-            Dim ze As New ZipEntry(strFile)
+            Dim ze As New ZipEntry(Path.GetFileName(strFile))
             ' The entry is stamped with the time of zipping, not the file's own modification time.
             ze.DateTime = DateTime.Now
 

@@ -57,12 +57,12 @@ Public Class DateAndTime
     End Function
     Public Shared Function GetDateAndTime() As String
         ' This date part is 10 characters, which ReturnMilitaryTime relies on.
-        Dim DateString As String = DateTime.Now.ToString("MM/dd/yyyy")
+        Dim DateString As String = DateTime.Now.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim TimeString As String
         If Globals.MilitaryTime Then
-            TimeString = DateTime.Now.ToString("HH:mm")
+            TimeString = DateTime.Now.ToString("HH:mm", Globalization.CultureInfo.InvariantCulture)
         Else
-            TimeString = DateTime.Now.ToString("hh:mm tt")
+            TimeString = DateTime.Now.ToString("hh:mm tt", Globalization.CultureInfo.InvariantCulture)
         End If
         Return DateString & " " & TimeString
     End Function

@@ -16,13 +16,12 @@ Public Class Email
         End If
 
         If Subject <> "" Then
-            ' Subject and body are added as given, so characters such as & or # in them are read
-            ' as part of the mailto syntax.
-            mailstr &= "?subject=" & Subject
+            ' Subject and body are escaped, so characters such as & or # in them stay text.
+            mailstr &= "?subject=" & Uri.EscapeDataString(Subject)
         End If
 
         If Body <> "" Then
-            mailstr &= IIf(Subject = "", "?", "&") & "body=" & Body
+            mailstr &= IIf(Subject = "", "?", "&") & "body=" & Uri.EscapeDataString(Body)
         End If
 
         Try

@@ -369,8 +369,8 @@ Public Class FileOperations
             Case 4
                 ' notworking correctly but would be at drive properties/remote admin
                 strDriveTypeDescription = "Remote"
-                ' No Return runs for code 4, so the function yields the enum's default value, 0.
                 MessageBox.Show("Drive type: " & strDriveTypeDescription)
+                Return DriveType.Remote
             Case 5
                 strDriveTypeDescription = "CdRom"
                 Return DriveType.CdRom
@@ -549,12 +549,9 @@ Public Class FileOperations
         ' create dummy file and write it to file
         ' make sure not path already and open already
         Dim fs As FileStream
-        Dim TempDummyFile As String = Path.GetTempFileName
+        Dim TempDummyFile As String = Path.GetRandomFileName
         Dim contents As String
         contents = CurrentPath
-        ' Path.GetTempFileName returns a full, rooted path, and Combine returns a rooted second
-        ' argument unchanged, so the probe file is created and deleted in the user's temp folder,
-        ' not under CurrentPath.
         TempDummyFile = CombinePathAndBaseFileName(CurrentPath, TempDummyFile)
         Try
             fs = New FileStream(TempDummyFile, FileMode.Create)
@@ -635,9 +632,8 @@ Public Class FileOperations
 
             ' rest of the selected file (searches are done in here)
             Dim i As Integer = 0
-            ' A blank line compares equal to Nothing in Visual Basic, so reading stops at the
-            ' first empty line and every field after it keeps its previous value.
-            While Not str = Nothing
+            ' A blank line is a field too, so reading stops only at the end of the file.
+            While str IsNot Nothing
 
                 Select Case i
                     Case 0
@@ -807,16 +803,15 @@ Public Class FileOperations
 
         Dim FileSize As Long
         Dim theSingleFile As New FileInfo(FromFile)
-        ' FileSize holds the length divided by 1024 and rounded to a Long, while free space is
-        ' multiplied by 1024. Example: a 10,240-byte file gives 10, and a free-space value of "5"
-        ' gives 5120.
+        ' Both sides are in kilobytes: FileSize is the length divided by 1024 and rounded to a
+        ' Long, and GetFreeSpace gives kilobytes. Example: a 10,240-byte file gives 10.
         FileSize = theSingleFile.Length / 1024
 
         Dim FreeDiskSpace As String
         Dim iFreeDiskSpace As Double
         ' The result of GetFreeSpace is not checked here.
         GetFreeSpace(CurrentDrive(ToFile), FreeDiskSpace)
-        iFreeDiskSpace = CDbl(FreeDiskSpace) * 1024
+        iFreeDiskSpace = CDbl(FreeDiskSpace)
 
         If FileSize > iFreeDiskSpace Then
             MsgBox("Insufficient room to copy " & FromFile & " to " & ToFile, MsgBoxStyle.Exclamation, Title)

@@ -54,7 +54,8 @@ Partial Public Class frmAddImage
             lboImageName.Items.Add(GetBaseFileName(FileNames3(i)))
         Next
         For i = 0 To FileNames4.Length - 1
-            lboImageName.Items.Add(GetBaseFileName(FileNames4(i)))
+            ' On Windows "*.tif" also finds .tiff files; those are listed by the next loop.
+            If Not FileNames4(i).ToLower.EndsWith(".tiff") Then lboImageName.Items.Add(GetBaseFileName(FileNames4(i)))
         Next
         For i = 0 To FileNames5.Length - 1
             lboImageName.Items.Add(GetBaseFileName(FileNames5(i)))
@@ -111,6 +112,7 @@ Partial Public Class frmAddImage
         Try
             ' Cleared before loading so that a missing file or a failed load leaves the box empty
             ' rather than showing the previous image.
+            If picBox.Image IsNot Nothing Then picBox.Image.Dispose()
             picBox.Image = Nothing
 
             Dim bm As Drawing.Bitmap

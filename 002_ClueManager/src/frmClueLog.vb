@@ -113,7 +113,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.ClueNumber
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareClueNumbersDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareClueNumbersAscending)
                     LastSortAscending = Descending
@@ -121,7 +121,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.ClueFound
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareClueFoundDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareClueFoundAscending)
                     LastSortAscending = Descending
@@ -129,7 +129,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.TeamThatLocatedClue
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareTeamDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareTeamAscending)
                     LastSortAscending = Descending
@@ -137,7 +137,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.DateLocated
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareClueDateDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareClueDateAscending)
                     LastSortAscending = Descending
@@ -145,7 +145,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.CoordinatesOfFind
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareCoordinatesDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareCoordinatesAscending)
                     LastSortAscending = Descending
@@ -153,7 +153,7 @@ Public Class frmClueLog
             Case ClueDetailsNumber.ClueResolved
                 If Descending = True Then
                     mListClueDetails.Sort(New CompareClueResolvedDescending)
-                    LastSortAscending = Not Descending
+                    LastSortAscending = Descending
                 Else
                     mListClueDetails.Sort(New CompareClueResolvedAscending)
                     LastSortAscending = Descending
@@ -354,7 +354,7 @@ Public Class frmClueLog
         Dim maxlength As Integer = 0
         Dim length As Integer = 0
         If lvwClueLog.Items.Count = 0 Then
-            Return -1
+            Return lvwClueLog.Columns(column).Text.Length
         End If
         ' The width starts from the heading so a column is never narrower than its title. Example:
         ' heading "Clue #" (6) with longest cell "12" gives 6.
@@ -448,7 +448,7 @@ Public Class frmClueLog
             For j = 0 To lvi.SubItems.Count - 1 'this is the columns of the ListView
                 ' Every cell is wrapped in double quotes and followed by a comma, so each row ends
                 ' with a trailing comma.
-                s = """" & lvi.SubItems(j).Text & ""","
+                s = """" & Replace(lvi.SubItems(j).Text, """", """""") & ""","
                 rtn = rtn & s
             Next
             rtn = rtn & vbCrLf

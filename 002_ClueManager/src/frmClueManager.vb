@@ -569,7 +569,8 @@ Public Class frmClueManager
             End If
         End If
 
-        PrintListView()
+        ' A cancelled printer choice prints neither the details nor the image.
+        If Not PrintListView() Then Exit Sub
 
         ImageFileName = GetImageFilenameFromListView()
         ' The image is printed only when the Image Location row holds a name. That name is taken
@@ -612,7 +613,12 @@ Public Class frmClueManager
         Dim printdialog As New PrintPreviewDialog
 
         AddHandler PrintDocument1.PrintPage, AddressOf Me.PrintDocument1_PrintPage
-        PrintDocument1.Print()
+        PrintDocument1.PrinterSettings.PrinterName = Globals.SelectedPrinter
+        Try
+            PrintDocument1.Print()
+        Catch ex As Exception
+            MsgBox("Unable to print " & mImageFileName & ". " & ex.Message, MsgBoxStyle.Exclamation, Title)
+        End Try
     End Sub
 
     ''' <summary>
@@ -637,7 +643,6 @@ Public Class frmClueManager
         WidthI = PictureBox1.Width
         HeightI = PictureBox1.Height
 
-        PrintDocument1.PrinterSettings.PrinterName = Globals.SelectedPrinter
         Dim Papersize As System.Drawing.Printing.PaperSize = PrintDocument1.DefaultPageSettings.PaperSize
 
         ' PaperSize is in hundredths of an inch, which is also the default print page unit, so the
@@ -660,6 +665,8 @@ Public Class frmClueManager
         PictureRectangle = New Drawing.Rectangle(PicX, PicY, WidthI, HeightI)
 
         e.Graphics.DrawImage(PictureBox1.Image, PictureRectangle)
+        PictureBox1.Image = Nothing
+        Myimage.Dispose()
         Caption = mImageFileName
         ' The file path is drawn at the top-left corner, over the image if the image reaches that
         ' far.
@@ -940,7 +947,7 @@ Public Class frmClueManager
 
 #End Region
 
-    Private Sub PrintListView()
+    Private Function PrintListView() As Boolean
         Dim objPrintListView As frmSelectPrinter
         Dim pdat As System.Windows.Forms.DialogResult
         Dim strHeader As String
@@ -953,7 +960,7 @@ Public Class frmClueManager
         objPrintListView.Dispose()
 
         If pdat <> System.Windows.Forms.DialogResult.OK Then
-            Exit Sub
+            Return False
         End If
 
         Try
@@ -970,7 +977,8 @@ Public Class frmClueManager
         Catch objException As Exception
             MessageBox.Show(objException.Message)
         End Try
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' Each row becomes "label: value " with a line break. Example: "Clue Number: 001 ".
@@ -1466,7 +1474,7 @@ Public Class frmClueManager
             lvi = lvwClueDetails.Items(i)
 
             For j = 0 To lvi.SubItems.Count - 1
-                str = """" & lvi.SubItems(j).Text & """"
+                str = """" & Replace(lvi.SubItems(j).Text, """", """""") & """"
                 If j = 0 Then str = str & ","
                 strline = strline & str
             Next j

@@ -94,13 +94,18 @@ Public Class frmExport
         ' Copying runs on the UI thread, so the wait cursor shows while the form does not respond.
         Cursor.Current = Cursors.WaitCursor
 
-        CopyFiles(FromFolder, BaseFolder)
+        Dim Copied As Boolean = CopyFiles(FromFolder, BaseFolder)
 
         Cursor.Current = Cursors.Default
 
+        If Not Copied Then
+            MsgBox("Unable to export " & IncidentName & " to " & BaseFolder & ".", MsgBoxStyle.Critical, Title)
+            Exit Sub
+        End If
+
         MsgBox("Export to " & BaseFolder & " complete.", MsgBoxStyle.Information, Title)
 
-        ' Success is set only after CopyFiles returns; every earlier exit leaves it unchanged.
+        ' Success is set only after every file is copied; every earlier exit leaves it unchanged.
         Success = MenuReturnValues.Success
         Me.Close()
 
@@ -157,7 +162,7 @@ Public Class frmExport
         DriveString = CurrentDrive(ToFile)
         GetFreeSpace(DriveString, KiloBytesFree)
 
-        FreeSpace = CDbl(KiloBytesFree) * 1024
+        FreeSpace = CDbl(KiloBytesFree)
 
         ' Returns False only when the estimate is larger; equal values still pass the check.
         If KilobytesNeeded > FreeSpace Then
@@ -301,6 +306,8 @@ Public Class frmExport
                 End Try
             Next i
             For i = 0 To tifFiles.Length - 1
+                ' On Windows "*.tif" also finds .tiff files; those are copied by the next loop.
+                If tifFiles(i).ToLower.EndsWith(".tiff") Then Continue For
                 tifFiles(i) = GetBaseFileName(tifFiles(i))
                 FromPath = CombinePathAndBaseFileName(FromFile, tifFiles(i))
                 ToPath = CombinePathAndBaseFileName(ToFile, tifFiles(i))

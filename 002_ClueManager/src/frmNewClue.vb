@@ -314,8 +314,9 @@ Public Class frmNewClue
         txtOperationaPeriod.Text = txtOperationaPeriod.Text.Trim
         ' A non-empty period also becomes the default for the next new clue. For example, entering
         ' 3 here makes the next new clue open with 3 filled in. An empty period is saved as Blank
-        ' and leaves the default unchanged.
-        If txtOperationaPeriod.Text.Length = 0 Then txtOperationaPeriod.Text = Blank Else OperationalPeriod = CInt(txtOperationaPeriod.Text)
+        ' and leaves the default unchanged. A period that is not a whole number, such as II, is
+        ' saved as typed and clears the default.
+        If txtOperationaPeriod.Text.Length = 0 Then txtOperationaPeriod.Text = Blank Else Integer.TryParse(txtOperationaPeriod.Text, OperationalPeriod)
 
         myClueDetails(i).OperationaPeriod = txtOperationaPeriod.Text
         txtXRef.Text = txtXRef.Text.Trim
@@ -326,7 +327,7 @@ Public Class frmNewClue
         myClueDetails(i).PersonThatLocatedClue = cboPersonThatLocatedClue.Text
         myClueDetails(i).ClueFound = cboClueFound.Text
         myClueDetails(i).CoordinatesOfFind = cboCoordinatesOfFind.Text
-        txtOptionalNotes.Text = txtOptionalNotes.Text.Trim
+        txtOptionalNotes.Text = txtOptionalNotes.Text.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Trim
         If txtOptionalNotes.Text.Length = 0 Then txtOptionalNotes.Text = Blank
         myClueDetails(i).OptionalNotes = txtOptionalNotes.Text
         myClueDetails(i).Photo = CStr(cboPhoto.SelectedItem)
@@ -341,7 +342,7 @@ Public Class frmNewClue
         If txtOther.Text.Length = 0 Then txtOther.Text = Blank
         myClueDetails(i).Other = txtOther.Text
         myClueDetails(i).AuthenticityOfClue = CStr(cboAuthenticityOfClue.SelectedItem)
-        txtActionTaken.Text = txtActionTaken.Text.Trim
+        txtActionTaken.Text = txtActionTaken.Text.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Trim
         If txtActionTaken.Text.Length = 0 Then txtActionTaken.Text = Blank
         myClueDetails(i).ActionTaken = txtActionTaken.Text
         myClueDetails(i).ClueResolved = CStr(cboClueResolved.SelectedItem)

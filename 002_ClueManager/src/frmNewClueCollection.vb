@@ -127,17 +127,12 @@ Public Class frmNewClueCollection
             Dim rtn As DialogResult = .ShowDialog()
 
             ' If they pressed OK (1) then assign the selected path to the savefolder and textbox
+            ' On cancel the saved folder and the textbox stay as they were. Accept reads only
+            ' txtFolder, so this is the folder that gets used.
             If rtn = DialogResult.OK Then
                 FolderSaveName = .SelectedPath.ToString
-            Else
-                ' On cancel the saved folder falls back to ApplicationFolder. Accept later
-                ' overwrites FolderSaveName from txtFolder anyway.
-                FolderSaveName = ApplicationFolder
+                txtFolder.Text = .SelectedPath.ToString
             End If
-
-            ' The textbox takes the dialog's path whether or not OK was pressed. Accept reads only
-            ' txtFolder, so this is the folder that gets used.
-            txtFolder.Text = .SelectedPath.ToString
 
         End With
 

@@ -72,7 +72,7 @@ Partial Public Class frmNewPhysicalClue
             txtClueNumber.Focus()
             Exit Sub
         End If
-        If CType(txtClueNumber.Text, Integer) > MaximumNumberOfClues Or CType(txtClueNumber.Text, Integer) < 1 Then
+        If Val(txtClueNumber.Text) > MaximumNumberOfClues Or Val(txtClueNumber.Text) < 1 Then
             MsgBox("The Clue Number must be between 1 and " & MaximumNumberOfClues.ToString & ". Please supply another number.", MsgBoxStyle.Critical, Title)
             txtClueNumber.Focus()
             Exit Sub

@@ -34,7 +34,7 @@ Partial Public Class frmRenameClueNumber
             txtClueNumber.Focus()
             Exit Sub
         End If
-        If CInt(txtClueNumber.Text) > MaximumNumberOfClues Or CInt(txtClueNumber.Text) < 1 Then
+        If Val(txtClueNumber.Text) > MaximumNumberOfClues Or Val(txtClueNumber.Text) < 1 Then
             MsgBox("The Clue Number must be between 1 and " & MaximumNumberOfClues.ToString & ". Please supply another number.", MsgBoxStyle.Critical, Title)
             txtClueNumber.Focus()
             Exit Sub

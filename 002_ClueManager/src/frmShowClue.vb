@@ -177,7 +177,7 @@ Public Class frmShowClue
 		For i As Integer = 0 To li.SubItems.Count - 1
 			' Each field is wrapped in double quotes so that a comma inside a detail stays in one
 			' CSV field. Header fields are not quoted.
-			allStrings(i) = """" & CStr(li.SubItems(i).Text) & """"
+			allStrings(i) = """" & Replace(CStr(li.SubItems(i).Text), """", """""") & """"
 		Next
 		Return String.Join(sDelimeter, allStrings)
 	End Function

@@ -92,7 +92,7 @@ Public Class mydebug
     ''' A Declare defaults to ANSI, so the fixed 128-character string is marshalled as 128 bytes.
     ''' </summary>
     Private Declare Function GetVersionEx Lib "kernel32" (ByRef lpVersionInformation As OSVERSIONINFOEX) As Integer
-    Private Declare Function GetVersionAdv Lib "kernel32" Alias "GetVersion" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
+    Private Declare Function GetVersionAdv Lib "kernel32" Alias "GetVersionExA" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
     Private Declare Function GetLastError Lib "kernel32" () As Integer
     Private Declare Function GetSystemMetrics Lib "user32" (ByVal nIndex As Integer) As Integer
 
@@ -233,12 +233,12 @@ Public Class mydebug
                 CStr(myInfo.dwMinorVersion) & "." & _
                 CStr(myInfo.dwBuildNumber) & Environment.NewLine & _
                 myInfo.szCSDVersion
-                Select Case Len(myInfo)
+                Select Case myInfo.dwMinorVersion
                     Case 0
                         Return ("Windows 95" & VersionInfo)
                     Case 10
                         Return ("Windows 98" & VersionInfo)
-                    Case 9
+                    Case 90
                         Return ("Windows ME" & VersionInfo)
                 End Select
             Else
@@ -328,7 +328,7 @@ Public Class mydebug
                 End Select
             End If
         Catch ex As Exception
-            ErrorNum = GetLastError()
+            ErrorNum = Marshal.GetLastWin32Error()
             System.Windows.Forms.MessageBox.Show(ErrorNum.ToString())
             Return String.Empty
         End Try
