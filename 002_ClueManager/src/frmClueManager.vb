@@ -617,7 +617,7 @@ Public Class frmClueManager
         Try
             PrintDocument1.Print()
         Catch ex As Exception
-            MsgBox("Unable to print " & mImageFileName & ". " & ex.Message, MsgBoxStyle.Exclamation, Title)
+            MsgBox("Unable to print " & mImageFileName, MsgBoxStyle.Exclamation, Title)
         End Try
     End Sub
 
