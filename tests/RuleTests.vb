@@ -209,6 +209,12 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub CheckDiskSpace_ReadsTheFreeSpaceOfTheFoldersDrive()
+        ' Whether or not the machine lists that drive as a mount point.
+        Assert.True(FileOperations.CheckDiskSpace(FileOperations.CurrentDrive(Folder)))
+    End Sub
+
+    <Fact>
     Public Sub GetIni_KeepsSettingsWhenFileIsMissingOrValuesAreUnknown()
         MilitaryTime = False
         OperationalPeriod = 5

@@ -1,7 +1,9 @@
-/* Stand-in for the three Windows kernel32 functions Clue Manager calls, which Mono doesn't have.
+/* Stand-in for the four Windows kernel32 functions Clue Manager calls, which Mono doesn't have.
    Mono loads it for "kernel32" as libkernel32.so from the program's folder; the build puts it there.
-   GetDriveTypeA tells the drive type from the file system that holds the path, GetVersionEx
+   GetDriveTypeA tells the drive type from the file system that holds the path,
+   GetDiskFreeSpaceExA the bytes free and in all on it, GetVersionEx
    answers that it cannot tell a Windows version, and GetLastError gives the last error. */
+#include <sys/statvfs.h>
 #include <sys/vfs.h>
 
 #define DRIVE_NO_ROOT_DIR 1
@@ -37,6 +39,22 @@ unsigned int GetDriveTypeA(const char *path)
     default:
         return DRIVE_FIXED;
     }
+}
+
+/* Returns a 64-bit value, as the program's Declare reads one. */
+long long GetDiskFreeSpaceExA(const char *path, unsigned long long *available,
+                              unsigned long long *total, unsigned long long *free)
+{
+    struct statvfs fs;
+
+    if (statvfs(path, &fs) != 0) {
+        last_error = ERROR_PATH_NOT_FOUND;
+        return 0;
+    }
+    *available = (unsigned long long)fs.f_bavail * fs.f_frsize;
+    *total = (unsigned long long)fs.f_blocks * fs.f_frsize;
+    *free = (unsigned long long)fs.f_bfree * fs.f_frsize;
+    return 1;
 }
 
 int GetVersionEx(void *info)
