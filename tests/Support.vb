@@ -31,6 +31,9 @@ Public MustInherit Class ProgramTest
         HelpExists = False
         MilitaryTime = True
         OperationalPeriod = 1
+        ' Any free space will do, so a nearly full test machine raises no low-space warnings.
+        MinimumDriveSize = 0
+        LowDriveSize = 0
         LastSortItem = ClueDetailsNumber.ClueNumber
         LastSortAscending = False
         mlvwClueDetails = Nothing
