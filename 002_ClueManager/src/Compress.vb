@@ -1,5 +1,5 @@
 Imports ICSharpCode.SharpZipLib, System, System.IO
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Imports ICSharpCode.SharpZipLib.Zip
 
 Public Class Compress
