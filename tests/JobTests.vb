@@ -187,7 +187,7 @@ Public Class JobTests
     Public Sub BugReport_ShowsMessage_WritesReportAndZipsTheCollection()
         OpenCollection("001|Alpha|Cap|No")
         Using a As New Answers("OK")
-            mydebug.m("Boom happened", "at Somewhere()", False)
+            mydebug.ReportBug("Boom happened", "at Somewhere()", False)
             Assert.Equal(1, a.Seen.Count)
             Assert.Contains("The file ClueManagerBugReport.rar has been created in the folder " & Folder & ".", a.Seen(0))
             Assert.Contains("Boom happened" & vbNewLine & "at Somewhere()" & vbNewLine & vbNewLine & "You can carry on using Clue Manager.", a.Seen(0))

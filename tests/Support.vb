@@ -37,7 +37,7 @@ Public MustInherit Class ProgramTest
         LastSortItem = ClueDetailsNumber.ClueNumber
         LastSortAscending = False
         mlvwClueDetails = Nothing
-        frmClueManager.F2 = Nothing
+        frmClueManager.ClueLogForm = Nothing
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

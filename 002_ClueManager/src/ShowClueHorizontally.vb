@@ -19,7 +19,7 @@ Public Class frmShowClueHorizontally
         'Add any initialization after the InitializeComponent() call
     End Sub
 
-    Private Sub frmClueLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmShowClueHorizontally_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UpdateLog()      'Update log and display settings
 
     End Sub

@@ -83,7 +83,7 @@ Public Module StartModule
     ''' </summary>
     Private Sub MYExceptionHandler(ByVal sender As Object, ByVal e As System.UnhandledExceptionEventArgs)
         Dim ex As Exception = CType(e.ExceptionObject, Exception)
-        mydebug.m(ex.Message, ex.StackTrace, True)
+        mydebug.ReportBug(ex.Message, ex.StackTrace, True)
         End
     End Sub
 
@@ -92,7 +92,7 @@ Public Module StartModule
     ''' </summary>
     Private Sub MYThreadHandler(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
         'Show the exception to the user so they can tell us what's happened
-        mydebug.m(e.Exception.Message, e.Exception.StackTrace, True)
+        mydebug.ReportBug(e.Exception.Message, e.Exception.StackTrace, True)
         End
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class frmAddImage
         InitializeComponent()
     End Sub
 
-    Private Sub frmInitializeSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAddImage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '***************************************************************************
         '*  Purpose: Initialization Procedure
@@ -30,35 +30,35 @@ Partial Public Class frmAddImage
 
     Private Sub LoadImages()
 
-        Dim FileNames() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.jpg")
-        Dim FileNames2() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.bmp")
-        Dim FileNames3() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.gif")
-        Dim FileNames4() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.tif")
-        Dim FileNames5() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.tiff")
+        Dim jpgFiles() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.jpg")
+        Dim bmpFiles() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.bmp")
+        Dim gifFiles() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.gif")
+        Dim tifFiles() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.tif")
+        Dim tiffFiles() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.tiff")
         Dim i As Integer
 
         ' When there are no images, the list stays empty and ImageFileName stays "".
-        If (FileNames.Length + FileNames2.Length + FileNames3.Length + FileNames4.Length + FileNames5.Length) = 0 Then
+        If (jpgFiles.Length + bmpFiles.Length + gifFiles.Length + tifFiles.Length + tiffFiles.Length) = 0 Then
             MsgBox("No image files in " & FolderSaveName, MsgBoxStyle.Information, Title)
             Exit Sub
         End If
 
         lboImageName.Items.Clear()
-        For i = 0 To FileNames.Length - 1
-            lboImageName.Items.Add(GetBaseFileName(FileNames(i)))
+        For i = 0 To jpgFiles.Length - 1
+            lboImageName.Items.Add(GetBaseFileName(jpgFiles(i)))
         Next
-        For i = 0 To FileNames2.Length - 1
-            lboImageName.Items.Add(GetBaseFileName(FileNames2(i)))
+        For i = 0 To bmpFiles.Length - 1
+            lboImageName.Items.Add(GetBaseFileName(bmpFiles(i)))
         Next
-        For i = 0 To FileNames3.Length - 1
-            lboImageName.Items.Add(GetBaseFileName(FileNames3(i)))
+        For i = 0 To gifFiles.Length - 1
+            lboImageName.Items.Add(GetBaseFileName(gifFiles(i)))
         Next
-        For i = 0 To FileNames4.Length - 1
+        For i = 0 To tifFiles.Length - 1
             ' On Windows "*.tif" also finds .tiff files; those are listed by the next loop.
-            If Not FileNames4(i).ToLower.EndsWith(".tiff") Then lboImageName.Items.Add(GetBaseFileName(FileNames4(i)))
+            If Not tifFiles(i).ToLower.EndsWith(".tiff") Then lboImageName.Items.Add(GetBaseFileName(tifFiles(i)))
         Next
-        For i = 0 To FileNames5.Length - 1
-            lboImageName.Items.Add(GetBaseFileName(FileNames5(i)))
+        For i = 0 To tiffFiles.Length - 1
+            lboImageName.Items.Add(GetBaseFileName(tiffFiles(i)))
         Next
         ' Setting the first index raises SelectedIndexChanged, so the first name in sorted order
         ' is previewed as soon as the dialog opens.
@@ -78,7 +78,7 @@ Partial Public Class frmAddImage
 
     End Sub
 
-    Private Sub btnHelpInitializeIncident_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelpBackup.Click
+    Private Sub btnHelpBackup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelpBackup.Click
 
         '***************************************************************************
         '*  Purpose: Calls the user manual help on adding an image

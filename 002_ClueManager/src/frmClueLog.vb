@@ -48,9 +48,9 @@ Public Class frmClueLog
     End Sub
 
     ''' <summary>
-    ''' Despite its name this handles DoubleClick, so a single click only selects a row.
+    ''' A single click only selects a row.
     ''' </summary>
-    Private Sub lvwClueLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvwClueLog.DoubleClick
+    Private Sub lvwClueLog_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvwClueLog.DoubleClick
         DoMyClick()
     End Sub
 
@@ -62,22 +62,22 @@ Public Class frmClueLog
     Private Sub lvwClueLog_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvwClueLog.ColumnClick
         Select Case e.Column
             Case 0  'clue number column
-                SortByClueNumber(blnClueNumberAscending, ClueDetailsNumber.ClueNumber)
+                SortByColumn(blnClueNumberAscending, ClueDetailsNumber.ClueNumber)
                 blnClueNumberAscending = Not blnClueNumberAscending
             Case 1  'clue found column
-                SortByClueNumber(blnClueFoundAscending, ClueDetailsNumber.ClueFound)
+                SortByColumn(blnClueFoundAscending, ClueDetailsNumber.ClueFound)
                 blnClueFoundAscending = Not blnClueFoundAscending
             Case 2  'team that located the clue
-                SortByClueNumber(blnTeamAscending, ClueDetailsNumber.TeamThatLocatedClue)
+                SortByColumn(blnTeamAscending, ClueDetailsNumber.TeamThatLocatedClue)
                 blnTeamAscending = Not blnTeamAscending
             Case 3  'time column (use date here)
-                SortByClueNumber(blnClueDateAscending, ClueDetailsNumber.DateLocated)
+                SortByColumn(blnClueDateAscending, ClueDetailsNumber.DateLocated)
                 blnClueDateAscending = Not blnClueDateAscending
             Case 4  'coordinates column
-                SortByClueNumber(blnCoordinatesAscending, ClueDetailsNumber.CoordinatesOfFind)
+                SortByColumn(blnCoordinatesAscending, ClueDetailsNumber.CoordinatesOfFind)
                 blnCoordinatesAscending = Not blnCoordinatesAscending
             Case 5  'resolved column
-                SortByClueNumber(blnClueResolvedAscending, ClueDetailsNumber.ClueResolved)
+                SortByColumn(blnClueResolvedAscending, ClueDetailsNumber.ClueResolved)
                 blnClueResolvedAscending = Not blnClueResolvedAscending
             Case Else
                 ' Reached only if the list has more than six columns.
@@ -88,10 +88,10 @@ Public Class frmClueLog
     ''' <summary>
     ''' Rebuilds the list from its own cell text, not from myClueDetails, so column 3 holds the
     ''' joined date and time and that combined text is what gets sorted. Every row must have six
-    ''' subitems. Despite the name it sorts by whichever column WhichColumn gives; Descending True
+    ''' subitems. It sorts by whichever column WhichColumn gives; Descending True
     ''' picks the descending comparer.
     ''' </summary>
-    Public Shared Sub SortByClueNumber(ByVal Descending As Boolean, ByVal WhichColumn As ClueDetailsNumber)
+    Public Shared Sub SortByColumn(ByVal Descending As Boolean, ByVal WhichColumn As ClueDetailsNumber)
         Dim mListClueDetails As New ArrayList
         Dim lvi As ListViewItem
         Dim h As Integer
@@ -254,7 +254,7 @@ Public Class frmClueLog
         Next
         ' This re-sort clears and rebuilds the list a second time from the rows just added, so the
         ' colours set above are recomputed there.
-        SortByClueNumber(LastSortAscending, LastSortItem)
+        SortByColumn(LastSortAscending, LastSortItem)
         If mlvwClueLog.Columns.Count > 0 Then
             For i = 0 To mlvwClueLog.Columns.Count - 1
                 mlvwClueLog.Columns(i).Width = -2

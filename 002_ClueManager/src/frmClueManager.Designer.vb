@@ -65,7 +65,7 @@ Partial Class frmClueManager
     Friend WithEvents mnuExportClueCollection As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuImportImage As System.Windows.Forms.MenuItem
-    Friend WithEvents mnufrmRenameClueNumber As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRenameClueNumber As System.Windows.Forms.MenuItem
     Friend WithEvents mnuMilitaryTime As System.Windows.Forms.MenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
@@ -119,7 +119,7 @@ Partial Class frmClueManager
         Me.mnuSaveClueAsCSVFile = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.mnuDeleteClue = New System.Windows.Forms.MenuItem
-        Me.mnufrmRenameClueNumber = New System.Windows.Forms.MenuItem
+        Me.mnuRenameClueNumber = New System.Windows.Forms.MenuItem
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
         Me.mnuCMHelp = New System.Windows.Forms.MenuItem
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
@@ -338,7 +338,7 @@ Partial Class frmClueManager
         '
         'ContextMenuClueNumber
         '
-        Me.ContextMenuClueNumber.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddClueDetails, Me.mnuPrintClue, Me.mnuDuplicateClue, Me.MenuItem5, Me.mnuSaveClueAsTXTFile, Me.mnuSaveClueAsCSVFile, Me.MenuItem2, Me.mnuDeleteClue, Me.mnufrmRenameClueNumber, Me.MenuItem1, Me.mnuCMHelp})
+        Me.ContextMenuClueNumber.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddClueDetails, Me.mnuPrintClue, Me.mnuDuplicateClue, Me.MenuItem5, Me.mnuSaveClueAsTXTFile, Me.mnuSaveClueAsCSVFile, Me.MenuItem2, Me.mnuDeleteClue, Me.mnuRenameClueNumber, Me.MenuItem1, Me.mnuCMHelp})
         '
         'mnuAddClueDetails
         '
@@ -380,10 +380,10 @@ Partial Class frmClueManager
         Me.mnuDeleteClue.Index = 7
         Me.mnuDeleteClue.Text = "Delete Clue"
         '
-        'mnufrmRenameClueNumber
+        'mnuRenameClueNumber
         '
-        Me.mnufrmRenameClueNumber.Index = 8
-        Me.mnufrmRenameClueNumber.Text = "Renumber Clue"
+        Me.mnuRenameClueNumber.Index = 8
+        Me.mnuRenameClueNumber.Text = "Renumber Clue"
         '
         'MenuItem1
         '

@@ -428,7 +428,7 @@ Public Class frmClueManager
             ShowFormTitle()
             UpdateListViews()
             ' The log is refreshed only if it was ever opened.
-            If Not IsNothing(F2) Then frmClueLog.UpdateLog()
+            If Not IsNothing(ClueLogForm) Then frmClueLog.UpdateLog()
         End If
 
     End Sub
@@ -678,15 +678,15 @@ Public Class frmClueManager
         GenerateClueLog()
     End Sub
 
-    Private Sub mnuRenameSubjectArea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnufrmRenameClueNumber.Click
+    Private Sub mnuRenameClueNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRenameClueNumber.Click
         Dim formadd As frmRenameClueNumber
-        Dim SelectedItemIndex As String
+        Dim entry As String
         Dim whichtimeline As Integer
 
         If lvwClueNumber.SelectedItems.Count > 0 Then
 
-            SelectedItemIndex = lvwClueNumber.SelectedItems(0).Text
-            whichtimeline = frmNewClue.GetWhichtimeline(SelectedItemIndex)
+            entry = lvwClueNumber.SelectedItems(0).Text
+            whichtimeline = frmNewClue.GetWhichtimeline(entry)
 
             ' -1 means no slot holds this clue number.
             If whichtimeline = -1 Then
@@ -694,7 +694,7 @@ Public Class frmClueManager
                 Exit Sub
             End If
 
-            formadd = New frmRenameClueNumber(SelectedItemIndex, whichtimeline)
+            formadd = New frmRenameClueNumber(entry, whichtimeline)
             formadd.Icon = Me.Icon
 
             formadd.ShowDialog(Me)
@@ -776,7 +776,7 @@ Public Class frmClueManager
         End If
     End Sub
 
-    Private Sub lvwlvwClueNumber_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwClueNumber.Click
+    Private Sub lvwClueNumber_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwClueNumber.Click
         DoClick()
     End Sub
 
@@ -867,7 +867,7 @@ Public Class frmClueManager
         End If
     End Sub
 
-    Private Sub lvwlvwClueDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwClueDetails.Click
+    Private Sub lvwClueDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwClueDetails.Click
         DoDetailsClick()
 
     End Sub
@@ -948,16 +948,16 @@ Public Class frmClueManager
 #End Region
 
     Private Function PrintListView() As Boolean
-        Dim objPrintListView As frmSelectPrinter
+        Dim selectprinter As frmSelectPrinter
         Dim pdat As System.Windows.Forms.DialogResult
         Dim strHeader As String
         Dim strBody As String
 
-        objPrintListView = New frmSelectPrinter
-        objPrintListView.Icon = Me.Icon
+        selectprinter = New frmSelectPrinter
+        selectprinter.Icon = Me.Icon
 
-        pdat = objPrintListView.ShowDialog()
-        objPrintListView.Dispose()
+        pdat = selectprinter.ShowDialog()
+        selectprinter.Dispose()
 
         If pdat <> System.Windows.Forms.DialogResult.OK Then
             Return False
@@ -1232,27 +1232,27 @@ Public Class frmClueManager
 
 #End Region
 
-    Public Shared WithEvents F2 As frmClueLog
+    Public Shared WithEvents ClueLogForm As frmClueLog
     ''' <summary>
     ''' Keeps a single log window. A disposed instance is replaced, and a live one is restored and
     ''' brought forward.
     ''' </summary>
     Private Sub GenerateClueLog()
 
-        If Not IsNothing(F2) Then
-            If Not F2.IsDisposed Then
+        If Not IsNothing(ClueLogForm) Then
+            If Not ClueLogForm.IsDisposed Then
                 ' form exists and hasn't been disposed. (May or may not be open.)
-                F2.WindowState = FormWindowState.Normal
-                F2.BringToFront()
+                ClueLogForm.WindowState = FormWindowState.Normal
+                ClueLogForm.BringToFront()
             Else
                 ' form has been disposed so "new" a new instance
-                F2 = New frmClueLog
-                F2.Show()
+                ClueLogForm = New frmClueLog
+                ClueLogForm.Show()
             End If
         Else
             ' Form was never created
-            F2 = New frmClueLog
-            F2.Show()
+            ClueLogForm = New frmClueLog
+            ClueLogForm.Show()
         End If
 
     End Sub
@@ -1490,7 +1490,7 @@ Public Class frmClueManager
     ''' on the number the new-clue dialog assigned.
     ''' </summary>
     Private Sub mnuDuplicateClue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDuplicateClue.Click
-        Dim SelectedItemIndex As String
+        Dim entry As String
         Dim formnew As frmNewPhysicalClue
         Dim formclue As frmNewClue
         Dim str As String
@@ -1499,15 +1499,15 @@ Public Class frmClueManager
 
         If lvwClueNumber.SelectedItems.Count = 0 Then Exit Sub
 
-        SelectedItemIndex = lvwClueNumber.SelectedItems(0).Text
-        If SelectedItemIndex = "" Or SelectedItemIndex.Length = 0 Then Exit Sub
+        entry = lvwClueNumber.SelectedItems(0).Text
+        If entry = "" Or entry.Length = 0 Then Exit Sub
 
         If NumberOfClues > MaximumNumberOfClues Then
             MsgBox("Maximum number of clues reached.", MsgBoxStyle.Information, Title)
             Exit Sub
         End If
 
-        whichtimeline = frmNewClue.GetWhichtimeline(SelectedItemIndex)
+        whichtimeline = frmNewClue.GetWhichtimeline(entry)
         If whichtimeline = -1 Then
             MsgBox("ERROR in WhichTimeLine", MsgBoxStyle.OkOnly, Nothing)
             Exit Sub
@@ -1530,7 +1530,7 @@ Public Class frmClueManager
         If NumberOfClues >= 1 Then
             ShowFormTitle()
             UpdateListViews()
-            If Not IsNothing(F2) Then frmClueLog.UpdateLog()
+            If Not IsNothing(ClueLogForm) Then frmClueLog.UpdateLog()
         End If
 
         formclue = New frmNewClue(newnumber)
@@ -1547,12 +1547,12 @@ Public Class frmClueManager
     End Sub
 
     Private Sub mnuViewClues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewClues.Click
-        Dim objPrintListView As New frmShowClue
+        Dim showclue As New frmShowClue
 
-        objPrintListView.Icon = Me.Icon
+        showclue.Icon = Me.Icon
 
-        objPrintListView.ShowDialog()
-        objPrintListView.Dispose()
+        showclue.ShowDialog()
+        showclue.Dispose()
 
     End Sub
 
@@ -1705,12 +1705,12 @@ Public Class frmClueManager
     End Sub
 
     Private Sub mnuViewAllCluesHorizontally_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewAllCluesHorizontally.Click
-        Dim objPrintListView As New frmShowClueHorizontally
+        Dim showclues As New frmShowClueHorizontally
 
-        objPrintListView.Icon = Me.Icon
+        showclues.Icon = Me.Icon
 
-        objPrintListView.ShowDialog()
-        objPrintListView.Dispose()
+        showclues.ShowDialog()
+        showclues.Dispose()
 
     End Sub
 

@@ -1,6 +1,6 @@
 Public Class frmExport
 
-    Private Sub frmInitializeSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmExport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         btnHelpBackup.Enabled = HelpExists
 
         ' With no saved case folder, the application folder is the starting target.
@@ -17,7 +17,7 @@ Public Class frmExport
         Me.Close()
     End Sub
 
-    Private Sub btnHelpInitializeIncident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelpBackup.Click
+    Private Sub btnHelpBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelpBackup.Click
         ' A new form is created just to own the help window; CreateControl gives it a handle
         ' before ShowHelp uses it.
         Dim HelpForm As New Form
@@ -25,7 +25,7 @@ Public Class frmExport
         Help.ShowHelp(HelpForm, ApplicationFolder & HelpFileName, "export.htm")
     End Sub
 
-    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFolder.Click
+    Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFolder.Click
         Dim result As DialogResult
 
         ' Set the help text description for the FolderBrowserDialog.

@@ -359,7 +359,7 @@ Public Class frmNewClue
         frmClueManager.UpdateClueDetails(i)
 
         ' The log window is refreshed only when it is open. UpdateLog is set either way.
-        If Not IsNothing(frmClueManager.F2) Then frmClueLog.UpdateLog()
+        If Not IsNothing(frmClueManager.ClueLogForm) Then frmClueLog.UpdateLog()
         UpdateLog = True
 
         Me.Close()
@@ -424,7 +424,7 @@ Public Class frmNewClue
         dummyF.CreateControl()
         Help.ShowHelp(dummyF, ApplicationFolder & HelpFileName, "editclue.htm")
     End Sub
-    Private Sub cboComment_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboClueFound.KeyPress
+    Private Sub cboClueFound_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboClueFound.KeyPress
         If e.KeyChar = Chr(13) Then
             e.Handled = True
             cboClueFound.Focus()
@@ -494,7 +494,7 @@ Public Class frmNewClue
         txtImageName.Visible = False
         cboImageName.Visible = True
     End Sub
-    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImageLocation.Click
+    Private Sub btnImageLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImageLocation.Click
         Dim ImagesJpg() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.jpg")
         Dim ImagesBMP() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.bmp")
         Dim ImagesGif() As String = System.IO.Directory.GetFiles(FolderSaveName, "*.gif")

@@ -20,7 +20,7 @@ Public Class frmNewClueCollection
 #Region " Locals "
 
     '-----------------------------------------------------------------------------------------------
-    '   Name:       frmInitializeSearch_Load
+    '   Name:       frmNewClueCollection_Load
     '   Inputs:     ByVal sender As System.Object, ByVal e As System.EventArgs
     '
     '   Returns:    None
@@ -28,7 +28,7 @@ Public Class frmNewClueCollection
     '       Sets TXT1 to the path to use to initialize indexing
     '       and shares
     '-----------------------------------------------------------------------------------------------
-    Private Sub frmInitializeSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewClueCollection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Help is offered only when HelpExists is set.
         btnHelpInitializeIncident.Enabled = HelpExists
@@ -90,7 +90,7 @@ Public Class frmNewClueCollection
     End Sub
 
     '-----------------------------------------------------------------------------------------------
-    '   Name:       btnBrowse_Click
+    '   Name:       btnFolder_Click
     '   Inputs:     ByVal sender As System.Object, ByVal e As System.EventArgs
     '
     '   Returns:    None
@@ -99,7 +99,7 @@ Public Class frmNewClueCollection
     '       contains text files specifying which directories are included and which
     '       are included in this incident
     '-----------------------------------------------------------------------------------------------
-    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFolder.Click
+    Private Sub btnFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFolder.Click
 
         ' Bring up the standard folder browser to allow the selection of any folder,
         ' then set it into the textbox

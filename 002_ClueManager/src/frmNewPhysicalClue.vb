@@ -32,7 +32,7 @@ Partial Public Class frmNewPhysicalClue
     Private mblnDuplicate As Boolean = False
     Public Shared NewNumber As String
 
-    Private Sub frmInitializeSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewPhysicalClue_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         btnHelpInitializeIncident.Enabled = HelpExists
     End Sub
 
@@ -51,7 +51,7 @@ Partial Public Class frmNewPhysicalClue
     ''' Returns False when the number is already used, ignoring case. With no clues it is always
     ''' True.
     ''' </summary>
-    Private Function TitlenameExists(ByVal filename As String) As Boolean
+    Private Function ClueNumberUnused(ByVal filename As String) As Boolean
         If NumberOfClues = 0 Then
             Return True
         End If
@@ -67,7 +67,7 @@ Partial Public Class frmNewPhysicalClue
         Dim File As String
         Dim LogPath As String
         Dim fn As String
-        If IncidentNameExists() = False Then
+        If ClueNumberSupplied() = False Then
             MsgBox("Please supply a Clue Number.", MsgBoxStyle.Critical, Title)
             txtClueNumber.Focus()
             Exit Sub
@@ -86,7 +86,7 @@ Partial Public Class frmNewPhysicalClue
             txtClueNumber.Focus()
             Exit Sub
         End If
-        If TitlenameExists(File) = False Then
+        If ClueNumberUnused(File) = False Then
             MsgBox("The Clue Number " & File & " is already being used. Please supply another number.", MsgBoxStyle.Critical, Title)
             txtClueNumber.Focus()
             Exit Sub
@@ -147,7 +147,7 @@ Partial Public Class frmNewPhysicalClue
     End Function
 #End Region
 
-    Private Function IncidentNameExists() As Boolean
+    Private Function ClueNumberSupplied() As Boolean
         ' In Visual Basic, Nothing compares equal to an empty string, so this is True exactly when
         ' the box holds text.
         If txtClueNumber.Text <> "" Or txtClueNumber.Text <> Nothing Then Return True

@@ -28,7 +28,7 @@ Partial Public Class frmRenameClueCollection
 #End Region
 
 #Region " General Methods "
-    Private Sub frmInitializeSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmRenameClueCollection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         btnHelpInitializeIncident.Enabled = HelpExists
     End Sub
 

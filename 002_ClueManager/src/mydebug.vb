@@ -114,7 +114,7 @@ Public Class mydebug
     ''' incident it also archives FolderSaveName. The close flag only changes the last sentence of
     ''' the message; nothing here ends the program.
     ''' </summary>
-    Public Shared Sub m(ByVal str As String, ByVal str1 As String, ByVal close As Boolean)
+    Public Shared Sub ReportBug(ByVal str As String, ByVal str1 As String, ByVal close As Boolean)
         Dim MyZippedFilespec As String
         Dim ToBeDisplayed As String = "Date: " + Now().ToLongDateString() + vbNewLine
         ToBeDisplayed = ToBeDisplayed + "Time: " + Now().ToLongTimeString() + vbNewLine
