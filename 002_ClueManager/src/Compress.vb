@@ -7,7 +7,7 @@ Public Class Compress
     Public Shared Sub ZipIt(ByVal strSourceDir As String, ByVal strZipFileName As String)
         ' Only files directly in the folder are zipped; subfolders and their files are left out.
         Dim arrSourceFiles As String() = Directory.GetFiles(strSourceDir)
-        Dim strFile, strFilePath As String
+        Dim strFile As String
         Dim buffer() As Byte
         Dim i As Integer
         Dim z As New Crc32()

@@ -550,8 +550,6 @@ Public Class FileOperations
         ' make sure not path already and open already
         Dim fs As FileStream
         Dim TempDummyFile As String = Path.GetRandomFileName
-        Dim contents As String
-        contents = CurrentPath
         TempDummyFile = CombinePathAndBaseFileName(CurrentPath, TempDummyFile)
         Try
             fs = New FileStream(TempDummyFile, FileMode.Create)
@@ -599,16 +597,11 @@ Public Class FileOperations
             Else
 
                 ' file is empty
-                Dim ContentsOfTimeline As String
-                ContentsOfTimeline = ""
 
             End If
         Else
             ' an issue of fact here - file doesn't exist  - this could be new incident or corrupt incident name - must distinguish two.  new is ok
-            Dim ContentsOfTimeline As String
             ' file doesn't exist
-
-            ContentsOfTimeline = ""
         End If
         Return False
     End Function

@@ -97,7 +97,6 @@ Public Class frmShowClueHorizontally
 
     Private Sub PrintAllToCSVFile(ByVal lvw As System.Windows.Forms.ListView)
 
-        Dim blnAllOK As Boolean = True
         Dim objLVI As ListViewItem
         Dim dlgSave As New System.Windows.Forms.SaveFileDialog
 

@@ -169,17 +169,11 @@ Public Class frmClueLog
             ' AddTitles cleared every row, so h always equals the index of the item just added and
             ' the colour lands on that row.
             Dim itmx As ListViewItem = mlvwClueLog.Items.Add(cd1.ClueNumber)
-            cd1 = CType(myEnum.Current, ClueDetails)
             itmx.SubItems.Add(cd1.ClueFound)
-            cd1 = CType(myEnum.Current, ClueDetails)
             itmx.SubItems.Add(cd1.TeamThatLocatedClue)
-            cd1 = CType(myEnum.Current, ClueDetails)
             itmx.SubItems.Add(cd1.DateLocated)
-            cd1 = CType(myEnum.Current, ClueDetails)
             itmx.SubItems.Add(cd1.CoordinatesOfFind)
-            cd1 = CType(myEnum.Current, ClueDetails)
             itmx.SubItems.Add(cd1.ClueResolved)
-            cd1 = CType(myEnum.Current, ClueDetails)
             If cd1.ClueResolved = "No" Then
                 mlvwClueLog.Items(h).ForeColor = Color.Red
             ElseIf cd1.ClueResolved = "Pending" Then
@@ -350,7 +344,6 @@ Public Class frmClueLog
 
     Private Function GetWidth(ByVal column As Integer) As Integer 'loops through each value in a column to get the max width
         Dim itm As ListViewItem
-        Dim txt As String
         Dim maxlength As Integer = 0
         Dim length As Integer = 0
         If lvwClueLog.Items.Count = 0 Then
@@ -370,7 +363,6 @@ Public Class frmClueLog
         Dim i As Integer
         For i = 0 To lvwClueLog.Items.Count - 1
             itm = lvwClueLog.Items(i)
-            txt = itm.SubItems(column).Text
             length = itm.SubItems(column).Text.Length
             If length > maxlength Then
                 maxlength = length
@@ -383,7 +375,6 @@ Public Class frmClueLog
         Dim lst As Integer
         Dim text As String
         Dim w() As Integer   'array to hold the individual column widths
-        Dim fd As New frmSelectPrinter
         Try
             text = ConstructTitle()
             ReDim w(lvwClueLog.Columns.Count)
@@ -405,7 +396,6 @@ Public Class frmClueLog
     End Sub
 
     Private Sub mnuSaveLogAsCSVFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveLogAsCSVFile.Click
-        Dim fd As New frmSelectPrinter
         Try
             Dim text As String = ConstructCSVTitle()
             ' The file holds the name,value title block, the heading line, one blank line, then

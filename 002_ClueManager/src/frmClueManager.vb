@@ -361,7 +361,6 @@ Public Class frmClueManager
     Private Sub mnuCreateClueCollection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateClueCollection.Click
         If IncidentInProgress Then
             Dim answer As MsgBoxResult
-            Dim EndedSuccessfully As Boolean
 
             answer = MsgBox("You already have an incident in progress.  Do you want to start a new incident?", MsgBoxStyle.YesNo, Title)
             If answer = MsgBoxResult.Yes Then
@@ -405,7 +404,6 @@ Public Class frmClueManager
 
     Private Sub mnuNewPhyscialClue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewPhyscialClue.Click
         Dim newclue As frmNewPhysicalClue
-        Dim result As DialogResult
 
         ' The limit check uses strictly greater, so a new clue is still allowed when NumberOfClues
         ' equals MaximumNumberOfClues.
@@ -493,21 +491,12 @@ Public Class frmClueManager
     Private Sub mnuDeleteClue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteClue.Click
         Dim answer As MsgBoxResult
         Dim i As Integer
-        Dim str As String
-        Dim synonym As String
         Dim folder As String
-        Dim thestring As String
-        Dim foldername As String
         Dim entry As String
         Dim whichtimeline As Integer
         Dim incident As String
 
-        Dim SelectedItemIndex As Integer ' index of item selected
-
         If lvwClueNumber.SelectedItems.Count <= 0 Then Exit Sub
-
-        ' gets index of item selected
-        SelectedItemIndex = lvwClueNumber.SelectedIndices(0)
 
         entry = lvwClueNumber.SelectedItems(0).Text
 
@@ -552,13 +541,11 @@ Public Class frmClueManager
     ''' skipped and the details pane prints as it stands.
     ''' </summary>
     Private Sub mnuPrintClue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintClue.Click
-        Dim SelectedItemIndex As Integer
         Dim entry As String
         Dim ImageFileName As String
         Dim whichtimeline As Integer
 
         If lvwClueNumber.SelectedItems.Count > 0 Then
-            SelectedItemIndex = lvwClueNumber.SelectedIndices(0)
             entry = lvwClueNumber.SelectedItems(0).Text
 
             whichtimeline = frmNewClue.GetWhichtimeline(entry)
@@ -610,8 +597,6 @@ Public Class frmClueManager
     ''' mImageFileName, so that field must be set before this call.
     ''' </summary>
     Private Sub PrintImage()
-        Dim printdialog As New PrintPreviewDialog
-
         AddHandler PrintDocument1.PrintPage, AddressOf Me.PrintDocument1_PrintPage
         PrintDocument1.PrinterSettings.PrinterName = Globals.SelectedPrinter
         Try
@@ -907,13 +892,10 @@ Public Class frmClueManager
     ''' </summary>
     Private Sub UpdateListViews()
         Dim i As Integer
-        Dim loadingok As Boolean
-        Dim result As Boolean
         Dim entry As String
         Dim foldername As String
         Dim whichtimeline As Integer
 
-        loadingok = False
         ClearClueNumbers()
 
         ' Clear removed the columns as well, so the "Clue #" column is rebuilt here at the
@@ -932,7 +914,7 @@ Public Class frmClueManager
                 whichtimeline = frmNewClue.GetWhichtimeline(myClueDetails(i).ClueNumber)
                 ' Reads each clue's saved file from the collection folder into its slot before the
                 ' list is shown.
-                result = LoadTimeline(foldername, whichtimeline)
+                LoadTimeline(foldername, whichtimeline)
 
             Next i
 
@@ -1025,10 +1007,6 @@ Public Class frmClueManager
     ''' </summary>
     Private Function ClueNumbersEmpty() As Boolean
         Dim i As Integer
-        Dim allempty As Boolean
-
-        allempty = True
-
         For i = 0 To NumberOfClues - 1
             If myClueDetails(i).DateLocated.Length > 0 Then Return False
         Next
@@ -1350,14 +1328,12 @@ Public Class frmClueManager
     End Sub
 
     Private Sub mnuSaveClueAsTXTFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveClueAsTXTFile.Click
-        Dim SelectedItemIndex As Integer
         Dim entry As String
         Dim whichtimeline As Integer
 
         _extender.Enabled = False
 
         If lvwClueNumber.SelectedItems.Count > 0 Then
-            SelectedItemIndex = lvwClueNumber.SelectedIndices(0)
             entry = lvwClueNumber.SelectedItems(0).Text
 
             whichtimeline = frmNewClue.GetWhichtimeline(entry)
@@ -1400,14 +1376,12 @@ Public Class frmClueManager
     End Sub
 
     Private Sub mnuSaveClueAsCSVFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveClueAsCSVFile.Click
-        Dim SelectedItemIndex As Integer
         Dim entry As String
         Dim whichtimeline As Integer
 
         _extender.Enabled = False
 
         If lvwClueNumber.SelectedItems.Count > 0 Then
-            SelectedItemIndex = lvwClueNumber.SelectedIndices(0)
             entry = lvwClueNumber.SelectedItems(0).Text
 
             whichtimeline = frmNewClue.GetWhichtimeline(entry)
@@ -1662,16 +1636,13 @@ Public Class frmClueManager
         Dim objStream As StreamReader
 
         Dim strResponse As String
-        Dim strline As String
 
         Try
             objStream = New StreamReader(objHTTP.OpenRead("http://updates.example/Documents/ClueManagerVersion.txt"))
             strResponse = objStream.ReadToEnd
 
             objStream.Close()
-            strline = strResponse
-
-            CheckForUpdate = strline
+            CheckForUpdate = strResponse
         Catch objException As Exception
             If blnStartup = False Then
                 MsgBox(Err.Description)

@@ -44,7 +44,7 @@ Public Class frmExport
             If result = DialogResult.OK Then
                 ' The folder box is read-only, so this browse result is the only way to change the
                 ' target.
-                txtFolder.Text = (.SelectedPath).ToString()
+                txtFolder.Text = .SelectedPath
             End If
         End With
     End Sub
@@ -79,7 +79,7 @@ Public Class frmExport
             Exit Sub
         End If
 
-        BaseFolder = (txtFolder.Text)
+        BaseFolder = txtFolder.Text
 
         If Not NoDuplicateFiles(BaseFolder) Then
             Message = "The folder """ & BaseFolder & """ is already being used. Please select different base folder."

@@ -130,8 +130,8 @@ Public Class frmNewClueCollection
             ' On cancel the saved folder and the textbox stay as they were. Accept reads only
             ' txtFolder, so this is the folder that gets used.
             If rtn = DialogResult.OK Then
-                FolderSaveName = .SelectedPath.ToString
-                txtFolder.Text = .SelectedPath.ToString
+                FolderSaveName = .SelectedPath
+                txtFolder.Text = .SelectedPath
             End If
 
         End With

@@ -139,7 +139,7 @@ Partial Public Class frmNewPhysicalClue
             Return 0
         End If
         For i As Integer = 0 To MaximumNumberOfClues - 1
-            If myClueDetails(i).ClueNumber.ToString.Length <> 3 Then
+            If myClueDetails(i).ClueNumber.Length <> 3 Then
                 Return i
             End If
         Next

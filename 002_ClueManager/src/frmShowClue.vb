@@ -126,7 +126,6 @@ Public Class frmShowClue
 	
 	
 	Private Sub PrintAllToCSVFile(ByVal lvw As ListView)
-		Dim blnCreateHeader As Boolean = True
 		Dim strFileName As String
 		Dim lvwi As ListViewItem
 		Dim myTextFileOps As FileOpsReadWriteText
@@ -162,9 +161,9 @@ Public Class frmShowClue
         Dim allStrings() As String
         ' One slot for "Item" plus one per clue, so three clues give four fields.
         ReDim allStrings(mlvwClueNumber.Items.Count)
-        allStrings(0) = CStr("Item")
+        allStrings(0) = "Item"
 		For i As Integer = 0 To mlvwClueNumber.Items.Count - 1
-			allStrings(i + 1) = CStr("Clue " & mlvwClueNumber.Items(i).Text)
+			allStrings(i + 1) = "Clue " & mlvwClueNumber.Items(i).Text
 		Next
 		Return String.Join(sDelimeter, allStrings)
 	End Function
@@ -177,7 +176,7 @@ Public Class frmShowClue
 		For i As Integer = 0 To li.SubItems.Count - 1
 			' Each field is wrapped in double quotes so that a comma inside a detail stays in one
 			' CSV field. Header fields are not quoted.
-			allStrings(i) = """" & Replace(CStr(li.SubItems(i).Text), """", """""") & """"
+			allStrings(i) = """" & Replace(li.SubItems(i).Text, """", """""") & """"
 		Next
 		Return String.Join(sDelimeter, allStrings)
 	End Function
