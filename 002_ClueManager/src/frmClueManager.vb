@@ -782,67 +782,67 @@ Public Class frmClueManager
     Public Shared Sub UpdateClueDetails(ByVal ClueNumber As Integer)
         Dim lvw As Windows.Forms.ListViewItem
 
-        lvw = mlvwClueDetails.Items(0)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.ClueNumber)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).ClueNumber
 
-        lvw = mlvwClueDetails.Items(1)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.DateLocated)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).DateLocated
 
-        lvw = mlvwClueDetails.Items(2)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.TimeLocated)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).TimeLocated
 
-        lvw = mlvwClueDetails.Items(4)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.XRef)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).XRef
 
-        lvw = mlvwClueDetails.Items(5)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.TeamThatLocatedClue)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).TeamThatLocatedClue
 
-        lvw = mlvwClueDetails.Items(3)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.OperationaPeriod)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).OperationaPeriod
 
-        lvw = mlvwClueDetails.Items(6)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.PersonThatLocatedClue)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).PersonThatLocatedClue
 
-        lvw = mlvwClueDetails.Items(7)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.ClueFound)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).ClueFound
 
-        lvw = mlvwClueDetails.Items(8)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.CoordinatesOfFind)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).CoordinatesOfFind
 
-        lvw = mlvwClueDetails.Items(9)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.OptionalNotes)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).OptionalNotes
 
-        lvw = mlvwClueDetails.Items(10)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.Photo)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).Photo
 
-        lvw = mlvwClueDetails.Items(11)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.Photographer)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).Photographer
 
-        lvw = mlvwClueDetails.Items(12)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.ImageLocation)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).ImageLocation
 
-        lvw = mlvwClueDetails.Items(13)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.InstructionsToTeam)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).InstructionsToTeam
 
-        lvw = mlvwClueDetails.Items(14)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.Other)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).Other
 
-        lvw = mlvwClueDetails.Items(15)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.ActionTaken)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).ActionTaken
 
-        lvw = mlvwClueDetails.Items(16)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.ClueResolved)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).ClueResolved
 
-        lvw = mlvwClueDetails.Items(17)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.AuthenticityOfClue)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).AuthenticityOfClue
 
-        lvw = mlvwClueDetails.Items(18)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.PreparedBy)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).PreparedBy
 
-        lvw = mlvwClueDetails.Items(19)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.DatePrepared)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).DatePrepared
 
-        lvw = mlvwClueDetails.Items(20)
+        lvw = mlvwClueDetails.Items(ClueDetailsNumber.TimePrepared)
         lvw.SubItems(1).Text = myClueDetails(ClueNumber).TimePrepared
     End Sub
 

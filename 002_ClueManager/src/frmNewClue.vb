@@ -425,7 +425,7 @@ Public Class frmNewClue
         Help.ShowHelp(dummyF, ApplicationFolder & HelpFileName, "editclue.htm")
     End Sub
     Private Sub cboClueFound_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboClueFound.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             cboClueFound.Focus()
         End If
@@ -564,7 +564,7 @@ Public Class frmNewClue
     ''' exactly one line of the clue file.
     ''' </summary>
     Private Sub txtOptionalNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOptionalNotes.KeyPress, txtActionTaken.KeyPress
-        If e.KeyChar = Chr(13) Then e.Handled = True
+        If e.KeyChar = ControlChars.Cr Then e.Handled = True
     End Sub
 
 End Class

@@ -31,7 +31,7 @@ Public Class frmShowClue
 			lvwClueAllDetails.Columns.Add("Clue " & mlvwClueNumber.Items(IRow).Text, 200, HorizontalAlignment.Left)
 		Next IRow
 		' Each entry of ClueNames becomes one row, and its index picks the field in the Select
-		' Case below, so ClueNames must stay in the same order as Cases 0 to 20.
+		' Case below, so ClueNames must stay in the order of ClueDetailsNumber.
 		For ICol = 0 To ClueNames.Length - 1
 			lvwi = lvwClueAllDetails.Items.Add(ClueNames(ICol))
 			For IRow = 0 To NumberOfClues - 1
@@ -39,47 +39,47 @@ Public Class frmShowClue
 				' mlvwClueNumber.
 				IWhichClue = frmNewClue.GetWhichtimeline(mlvwClueNumber.Items(IRow).Text)
 				Select Case ICol
-					Case 0
+					Case ClueDetailsNumber.ClueNumber
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).ClueNumber)
-					Case 1
+					Case ClueDetailsNumber.DateLocated
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).DateLocated)
-					Case 2
+					Case ClueDetailsNumber.TimeLocated
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).TimeLocated)
-					Case 3
+					Case ClueDetailsNumber.OperationaPeriod
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).OperationaPeriod)
-					Case 4
+					Case ClueDetailsNumber.XRef
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).XRef)
-					Case 5
+					Case ClueDetailsNumber.TeamThatLocatedClue
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).TeamThatLocatedClue)
-					Case 6
+					Case ClueDetailsNumber.PersonThatLocatedClue
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).PersonThatLocatedClue)
-					Case 7
+					Case ClueDetailsNumber.ClueFound
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).ClueFound)
-					Case 8
+					Case ClueDetailsNumber.CoordinatesOfFind
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).CoordinatesOfFind)
-					Case 9
+					Case ClueDetailsNumber.OptionalNotes
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).OptionalNotes)
-					Case 10
+					Case ClueDetailsNumber.Photo
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).Photo)
-					Case 11
+					Case ClueDetailsNumber.Photographer
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).Photographer)
-					Case 12
+					Case ClueDetailsNumber.ImageLocation
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).ImageLocation)
-                    Case 13
+                    Case ClueDetailsNumber.InstructionsToTeam
                         lvwi.SubItems.Add(myClueDetails(IWhichClue).InstructionsToTeam)
-					Case 14
+					Case ClueDetailsNumber.Other
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).Other)
-					Case 15
+					Case ClueDetailsNumber.ActionTaken
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).ActionTaken)
-					Case 16
+					Case ClueDetailsNumber.ClueResolved
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).ClueResolved)
-					Case 17
+					Case ClueDetailsNumber.AuthenticityOfClue
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).AuthenticityOfClue)
-					Case 18
+					Case ClueDetailsNumber.PreparedBy
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).PreparedBy)
-					Case 19
+					Case ClueDetailsNumber.DatePrepared
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).DatePrepared)
-					Case 20
+					Case ClueDetailsNumber.TimePrepared
 						lvwi.SubItems.Add(myClueDetails(IWhichClue).TimePrepared)
 				End Select
 			Next IRow

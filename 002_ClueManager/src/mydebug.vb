@@ -223,9 +223,9 @@ Public Class mydebug
         myInfo.dwOSVersionInfoSize = Marshal.SizeOf(GetType(OSVERSIONINFO))
         myInfoXP.dwOSVersionInfoSize = Marshal.SizeOf(GetType(OSVERSIONINFOEX))
         Try
-            ' 1 is PlatformID.Win32Windows; every other platform takes the GetVersionEx path.
+            ' Every platform but Win32Windows takes the GetVersionEx path.
             id = CInt(Environment.OSVersion.Platform())
-            If id = 1 Then
+            If id = PlatformID.Win32Windows Then
                 id = GetVersionAdv(myInfo)
                 VersionInfo = Environment.NewLine & _
                 "Version: " & _
