@@ -15,7 +15,7 @@ Public Class CreateList
     Shared Sub RemoveUniqueAgencyDuplicates(ByVal items() As String)
         Dim orderedlist As New Arraylist
         Dim checklist As New Arraylist
-        Dim sortarray(), uppercasemember As String
+        Dim sortarray(), lowercasemember As String
         Dim i As Integer
         For i = 0 To items.Length - 1
             Dim istrim As String
@@ -23,11 +23,11 @@ Public Class CreateList
             'see if item is not nothing first, then trim first and get current member
             If Not items(i) Is Nothing AndAlso items(i).Length > 0 Then
                 istrim = items(i).Trim
-                uppercasemember = istrim.ToLower
+                lowercasemember = istrim.ToLower
                 'add the member in a non case-sensitive way for expected user result
-                If Not checklist.Contains(uppercasemember) Then
+                If Not checklist.Contains(lowercasemember) Then
                     orderedlist.Add(istrim)
-                    checklist.Add(uppercasemember)
+                    checklist.Add(lowercasemember)
                 End If
             End If
         Next i
@@ -49,7 +49,7 @@ Public Class CreateList
         Dim orderedlist As New Arraylist
         Dim checklist As New Arraylist
         Dim delis() As Char = {Chr(44)} 'comma delimiter
-        Dim sortarray(), uppercasemember As String
+        Dim sortarray(), lowercasemember As String
         Dim i As Integer
         For i = 0 To items.Length - 1
             If Not items(i) Is Nothing AndAlso items(i).Length > 0 Then
@@ -57,11 +57,11 @@ Public Class CreateList
                 ' Empty pieces, as from "a,,b" or a trailing comma, are not skipped, so an empty
                 ' string can appear once in the result.
                 For Each member As String In items2
-                    uppercasemember = member.Trim.ToLower
+                    lowercasemember = member.Trim.ToLower
                     'add the member in a non case-sensitive way for expected user result
-                    If Not checklist.Contains(uppercasemember) Then
+                    If Not checklist.Contains(lowercasemember) Then
                         orderedlist.Add(member.Trim)
-                        checklist.Add(uppercasemember)
+                        checklist.Add(lowercasemember)
                     End If
                 Next
             End If
@@ -80,16 +80,16 @@ Public Class CreateList
     Shared Sub RemoveRFDuplicates(ByVal items() As String)
         Dim orderedlist As New Arraylist
         Dim checklist As New Arraylist
-        Dim sortarray(), uppercasemember As String
+        Dim sortarray(), lowercasemember As String
         Dim i As Integer
         For i = 0 To items.Length - 1
             ' Whitespace-only entries are skipped because the length is tested after trimming.
             If Not items(i) Is Nothing AndAlso items(i).Trim.Length > 0 Then
-                uppercasemember = items(i).Trim.ToLower
+                lowercasemember = items(i).Trim.ToLower
                 'add the member in a non case-sensitive way for expected user result
-                If Not checklist.Contains(uppercasemember) Then
+                If Not checklist.Contains(lowercasemember) Then
                     orderedlist.Add(items(i).Trim)
-                    checklist.Add(uppercasemember)
+                    checklist.Add(lowercasemember)
                 End If
             End If
         Next

@@ -162,11 +162,11 @@ Public Class FileOperations
         ' when this is called a file in the folder to open must be selected
         ' files are named incident.tml
 
-        Dim filename As String
-        filename = "tml"
-        OpenFileDialog1.DefaultExt = filename
+        Dim extension As String
+        extension = "tml"
+        OpenFileDialog1.DefaultExt = extension
         ' only files with current (tml) extention appear
-        OpenFileDialog1.Filter = Title & " Files (*." & filename & ")|*." & filename
+        OpenFileDialog1.Filter = Title & " Files (*." & extension & ")|*." & extension
         ' This replaces the filter set just above, so the dialog lists only files named
         ' IncidentFilename.
         OpenFileDialog1.Filter = Title & " Files (" & IncidentFilename & ")|" & IncidentFilename

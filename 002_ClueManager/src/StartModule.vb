@@ -19,7 +19,7 @@ Public Module StartModule
     ''' <summary>
     ''' Single instance mutex
     ''' </summary>
-    Private m As Mutex
+    Private SingleInstanceMutex As Mutex
 
     ''' <summary>
     ''' Main routine
@@ -49,7 +49,7 @@ Public Module StartModule
         Dim firstInstance As Boolean
         ' Every copy uses the same mutex name, and only the first creator gets firstInstance =
         ' True.
-        m = New Mutex(True, "ClueManager.exe", firstInstance)
+        SingleInstanceMutex = New Mutex(True, "ClueManager.exe", firstInstance)
 
         'If we are already running get outta here
         If firstInstance = False Then
@@ -61,7 +61,7 @@ Public Module StartModule
         Application.Run(New frmClueManager)
 
         'Keep the mutex alive until this thread exits.
-        GC.KeepAlive(m)
+        GC.KeepAlive(SingleInstanceMutex)
     End Sub
 
     Private Sub Main_Shown()

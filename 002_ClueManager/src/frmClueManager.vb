@@ -491,7 +491,7 @@ Public Class frmClueManager
     Private Sub mnuDeleteClue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteClue.Click
         Dim answer As MsgBoxResult
         Dim i As Integer
-        Dim folder As String
+        Dim LogPath As String
         Dim entry As String
         Dim whichtimeline As Integer
         Dim incident As String
@@ -511,12 +511,12 @@ Public Class frmClueManager
 
             NumberOfClues = NumberOfClues - 1
 
-            folder = CombinePathAndBaseFileName(FolderSaveName, IncidentFilename)
+            LogPath = CombinePathAndBaseFileName(FolderSaveName, IncidentFilename)
 
             ' The incident file holds the collection name on the first line, then one clue number
             ' per line. With no clues left it holds only the name.
             If NumberOfClues = 0 Then
-                WriteFile(folder, IncidentName & vbCrLf)
+                WriteFile(LogPath, IncidentName & vbCrLf)
                 InitializeOneData(0)
                 FillClueDetails()
                 ShowFormTitle()
@@ -526,7 +526,7 @@ Public Class frmClueManager
                 For i = 0 To NumberOfClues - 1
                     incident = incident & myClueDetails(i).ClueNumber & vbCrLf
                 Next
-                WriteFile(folder, incident)
+                WriteFile(LogPath, incident)
                 Me.lvwClueNumber.Focus()
                 Me.lvwClueNumber.Update()
                 ' After a delete the first row is selected so the details pane shows a clue that
@@ -893,7 +893,7 @@ Public Class frmClueManager
     Private Sub UpdateListViews()
         Dim i As Integer
         Dim entry As String
-        Dim foldername As String
+        Dim filename As String
         Dim whichtimeline As Integer
 
         ClearClueNumbers()
@@ -910,11 +910,11 @@ Public Class frmClueManager
                 lvwClueNumber.Items.Add(myClueDetails(i).ClueNumber)
 
                 entry = myClueDetails(i).ClueNumber
-                foldername = CombinePathAndBaseFileName(FolderSaveName, entry)
+                filename = CombinePathAndBaseFileName(FolderSaveName, entry)
                 whichtimeline = frmNewClue.GetWhichtimeline(myClueDetails(i).ClueNumber)
                 ' Reads each clue's saved file from the collection folder into its slot before the
                 ' list is shown.
-                LoadTimeline(foldername, whichtimeline)
+                LoadTimeline(filename, whichtimeline)
 
             Next i
 
