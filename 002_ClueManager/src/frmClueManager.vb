@@ -305,7 +305,6 @@ Public Class frmClueManager
 
         mnuGenerateClueLog.Enabled = enable
         mnuMilitaryTime.Checked = MilitaryTime
-        mnuGenerateClueLog.Enabled = enable
     End Sub
 
     ''' <summary>
@@ -351,9 +350,7 @@ Public Class frmClueManager
     Private Sub mnuClues_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClues.Popup
         If ClueNumbersEmpty() Then
             mnuGenerateClueLog.Enabled = False
-            mnuGenerateClueLog.Enabled = False
         Else
-            mnuGenerateClueLog.Enabled = True
             mnuGenerateClueLog.Enabled = True
         End If
     End Sub
